@@ -1,0 +1,4 @@
+Partial Public Class GTE3
+    Inherits System.Windows.Forms.Form
+
+End Class

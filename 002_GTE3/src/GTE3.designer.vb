@@ -1,0 +1,50 @@
+Partial Class GTE3
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TOPIC As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents SD_LOG_Next As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SD_LOG_Last As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton5 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripLabel9 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents OutputListeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AusgabefensterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SpeechordnerFestlegenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents QuestDiagramToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripButton6 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ShowWhiteSpaceToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripLabel10 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents GOM As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents ToolStripButton8 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents TGAViewerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ExternToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SpeichernToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SpeichernUnterToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ÖffnenToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents NeuToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents AlleSpeichernToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SchließenToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents RückgängigToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents WiederhohlenToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStrip3 As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents AusschneidenToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents KopierenToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents EinfügenToolStripButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripDropDownButton1 As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents AuskommentierenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents WinzigesKommentarToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KleinesKommentarfeldToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MittleresKommentarfeldToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GroßesKommentarfeldToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ScriptHeaderToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SyntaxfilterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SimpleDialogToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -122,7 +122,7 @@ Ende:
         ' The file path is rebuilt from the button text, so it must match the file name loaded in
         ' loadSdText.
         Try
-            Dim obj As New StreamReader(My.Application.Info.DirectoryPath & "\SdTexte\" & sender.Text & ".d")
+            Dim obj As New StreamReader(CStr(My.Application.Info.DirectoryPath & "\SdTexte\" & sender.Text & ".d"))
             Ausgabe.SelText = obj.ReadToEnd
             obj.Close()
         Catch ex As Exception

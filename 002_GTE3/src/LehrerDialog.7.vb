@@ -2,12 +2,6 @@ Partial Public Class LehrerDialog
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Line feed only, so the generated script gets LF line endings rather than CR LF. The event
-    ''' handlers below take a parameter also named e, which hides this constant inside them.
-    ''' </summary>
-    Private Const e As Char = ChrW(10)
-
-    ''' <summary>
     ''' Appends the smithing menu and one handler per ticked recipe to T and returns it. With no
     ''' smithing item ticked, T comes back unchanged. Each recipe appears twice: as a choice inside
     ''' Dia_&lt;Npc&gt;_Teach_Smith and as a handler further down. Both are guarded by the same

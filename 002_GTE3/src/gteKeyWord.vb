@@ -26,12 +26,12 @@ Public Class gteKeyWord
             ' Each case needs a delimiter after the token it cuts. Without one, IndexOfAny
             ' returns -1 and Substring throws.
             Select Case _type
-                Case KeywordType.Include
+                Case KeywordType.typeClass
                     fullname = fullname.Substring(6).Trim
                     Dim del() As Char = {" "c, vbTab, vbLf, vbCr, "{"c}
                     fullname = fullname.Substring(0, fullname.IndexOfAny(del)).Trim
 
-                Case KeywordType.GlobalVariable
+                Case KeywordType.typeConst
                     fullname = fullname.Substring(6).Trim
                     Dim del() As Char = {" "c, vbTab, vbLf, vbCr, "="c, "["c}
                     ' The first token becomes the class and the next becomes the name. For
@@ -40,21 +40,21 @@ Public Class gteKeyWord
                     fullname = fullname.Substring(fullname.IndexOfAny(del)).Trim
                     fullname = fullname.Substring(0, fullname.IndexOfAny(del)).Trim
 
-                Case KeywordType.Class
+                Case KeywordType.typeFunc
                     fullname = fullname.Substring(5).Trim
                     Dim del() As Char = {" "c, vbTab, vbLf, vbCr, "("c}
                     _class = fullname.Substring(0, fullname.IndexOfAny(del))
                     fullname = fullname.Substring(fullname.IndexOfAny(del)).Trim
                     fullname = fullname.Substring(0, fullname.IndexOfAny(del)).Trim
 
-                Case KeywordType.Procedure
+                Case KeywordType.typeInstance
                     fullname = fullname.Substring(9).Trim
                     ' The class is the text between the first "(" and the first ")".
                     _class = fullname.Substring(fullname.IndexOf("(") + 1, fullname.IndexOf(")") - fullname.IndexOf("(") - 1)
                     Dim del() As Char = {" "c, vbTab, vbLf, vbCr, "("c, ","c, "{"c}
                     fullname = fullname.Substring(0, fullname.IndexOfAny(del)).Trim
 
-                Case KeywordType.Script
+                Case KeywordType.typeOutput
                     ' Only text after a "//" past position 0 becomes the class. Otherwise the
                     ' class is a line feed.
                     If fullname.IndexOf("//") > 0 Then
@@ -66,12 +66,12 @@ Public Class gteKeyWord
                     ' The name is the text between the first and last double quote.
                     fullname = fullname.Substring(fullname.IndexOf(""""c) + 1, fullname.LastIndexOf(""""c) - fullname.IndexOf(""""c) - 1).Trim
 
-                Case KeywordType.Action
+                Case KeywordType.typePrototype
                     fullname = fullname.Substring(10).Trim
                     Dim del() As Char = {" "c, vbTab, vbLf, vbCr, "{"c, "("c}
                     fullname = fullname.Substring(0, fullname.IndexOfAny(del)).Trim
 
-                Case KeywordType.Variable
+                Case KeywordType.typeVar
                     fullname = fullname.Substring(4).Trim
                     Dim del() As Char = {" "c, vbTab, vbLf, vbCr, ";"c, "["c, ","c, ")"c}
                     _class = fullname.Substring(0, fullname.IndexOfAny(del))

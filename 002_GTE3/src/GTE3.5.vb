@@ -251,12 +251,15 @@ Partial Public Class GTE3
             ToolStrip4.Location = New Point(327, 0)
             ToolStrip3.Location = New Point(159, 0)
             ToolStrip1.Location = New Point(3, 0)
+            ' Setting Dock to None in InitializeComponent lays the right-hand strip out
+            ' horizontally under Mono, where it would take the editor's whole width.
+            ToolStrip2.LayoutStyle = ToolStripLayoutStyle.VerticalStackWithOverflow
 
             ShowWhiteSpaceToolStripMenuItem.Checked = My.Settings.ShowWhiteSpace
             Ausgabe.DisplayWhitespace = My.Settings.ShowWhiteSpace
 
-            If Dir(My.Settings.FilterFile) <> "" Then
-                Label1.Text = My.Settings.FilterFile.Substring(My.Settings.FilterFile.LastIndexOf("\"))
+            If My.Settings.FilterFile <> "" AndAlso Dir(My.Settings.FilterFile) <> "" Then
+                Label1.Text = My.Settings.FilterFile.Substring(My.Settings.FilterFile.LastIndexOfAny("\/".ToCharArray))
             End If
 
             ' Set only when every step above has completed without an exception.

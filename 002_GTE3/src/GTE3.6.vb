@@ -333,10 +333,10 @@ Partial Public Class GTE3
 			' Substring from LastIndexOf keeps the leading backslash, for example
 			' "C:\Mod\Gothic.src" gives "\Gothic.src". If the label already shows that name, the
 			' method returns and the tree isn't rebuilt.
-			If Label1.Text = DFile.FileName.Substring(DFile.FileName.LastIndexOf("\")) Then
+			If Label1.Text = DFile.FileName.Substring(DFile.FileName.LastIndexOfAny("\/".ToCharArray)) Then
 				Exit Sub
 			End If
-			Label1.Text = DFile.FileName.Substring(DFile.FileName.LastIndexOf("\"))
+			Label1.Text = DFile.FileName.Substring(DFile.FileName.LastIndexOfAny("\/".ToCharArray))
 		End If
 	End Sub
 
@@ -366,7 +366,7 @@ Partial Public Class GTE3
 			FileView.Nodes.Clear()
 			With Me.FileView
 				.Nodes.Clear()
-				Dim path As String = My.Settings.FilterFile.Substring(0, My.Settings.FilterFile.LastIndexOf("\"))
+				Dim path As String = My.Settings.FilterFile.Substring(0, My.Settings.FilterFile.LastIndexOfAny("\/".ToCharArray))
 
 				Dim stream As New System.IO.StreamReader(My.Settings.FilterFile)
 				Dim line As String = ""
@@ -375,7 +375,7 @@ Partial Public Class GTE3
 					If Not line.Trim = "" Then
 						' The prefix keeps its trailing backslash, so the statement can be
 						' appended to it directly.
-						FileViewAddLineStatement(My.Settings.FilterFile.Substring(0, My.Settings.FilterFile.LastIndexOf("\") + 1), line)
+						FileViewAddLineStatement(My.Settings.FilterFile.Substring(0, My.Settings.FilterFile.LastIndexOfAny("\/".ToCharArray) + 1), line)
 					End If
 				End While
 				stream.Close()
@@ -473,7 +473,7 @@ Partial Public Class GTE3
 				s = tn.Text & "\" & s
 				tn = tn.Parent
 			End While
-			s = My.Settings.FilterFile.Substring(0, My.Settings.FilterFile.LastIndexOf("\") + 1) & s
+			s = My.Settings.FilterFile.Substring(0, My.Settings.FilterFile.LastIndexOfAny("\/".ToCharArray) + 1) & s
 			' A .src file becomes the new source list. Changing Label1.Text raises TextChanged,
 			' which rebuilds the tree from that file. Other files are opened for editing.
 			If e.Node.Text.ToUpper.EndsWith(".SRC") Then

@@ -315,12 +315,12 @@ Ende:
 
     Private Sub ExternToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExternToolStripMenuItem.Click
         ' Takes the program folder including its trailing backslash.
-        Dim path As String = System.Windows.Forms.Application.ExecutablePath.Substring(0, System.Windows.Forms.Application.ExecutablePath.LastIndexOf("\") + 1)
+        Dim path As String = System.Windows.Forms.Application.ExecutablePath.Substring(0, System.Windows.Forms.Application.ExecutablePath.LastIndexOfAny("\/".ToCharArray) + 1)
         path += "ADOUSADS.exe"
         ' Passes the FilterFile path up to and including the last "\Scripts" (8 characters),
         ' quoted so that spaces survive. For example, D:\Mod\Scripts\Content\Gothic.src gives
         ' "D:\Mod\Scripts".
-        Dim arg As String = """" + My.Settings.FilterFile.Substring(0, My.Settings.FilterFile.LastIndexOf("\Scripts") + 8) + """"
+        Dim arg As String = """" + My.Settings.FilterFile.Substring(0, My.Settings.FilterFile.Replace("/", "\").LastIndexOf("\Scripts") + 8) + """"
         Try
             Process.Start(path, arg)
         Catch ex As Exception

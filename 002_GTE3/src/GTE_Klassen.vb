@@ -48,11 +48,11 @@ Public Class gteFile
             Return _filepath & _filename
         End Get
         Set(ByVal value As String)
-            ' Splits at the last backslash, so the path keeps its trailing backslash and file
-            ' reads back as the same string. For example, C:\a\b.d gives "C:\a\" and "b.d".
-            ' Without a backslash the path is "".
-            _filepath = value.Substring(0, value.LastIndexOf("\") + 1) 'Pfad ermitteln & filepath befüllen
-            filename = value.Substring(value.LastIndexOf("\") + 1) 'Dateiname ermitteln & _filename befüllen
+            ' Splits at the last backslash or slash, so the path keeps its trailing separator and
+            ' file reads back as the same string. For example, C:\a\b.d gives "C:\a\" and "b.d".
+            ' Without a separator the path is "".
+            _filepath = value.Substring(0, value.LastIndexOfAny("\/".ToCharArray) + 1) 'Pfad ermitteln & filepath befüllen
+            filename = value.Substring(value.LastIndexOfAny("\/".ToCharArray) + 1) 'Dateiname ermitteln & _filename befüllen
             ' _tabPage must already be set. Both constructors assign it before file.
             _tabPage.ToolTipText = _filepath & _filename
         End Set
@@ -415,8 +415,8 @@ Public Class gteFoundItem
             Return _filepath & _filename
         End Get
         Private Set(ByVal value As String)
-            _filepath = value.Substring(0, value.LastIndexOf("\") + 1) 'Pfad ermitteln & filepath befüllen
-            _filename = value.Substring(value.LastIndexOf("\") + 1) 'Dateiname ermitteln & _filename befüllen
+            _filepath = value.Substring(0, value.LastIndexOfAny("\/".ToCharArray) + 1) 'Pfad ermitteln & filepath befüllen
+            _filename = value.Substring(value.LastIndexOfAny("\/".ToCharArray) + 1) 'Dateiname ermitteln & _filename befüllen
         End Set
     End Property
 

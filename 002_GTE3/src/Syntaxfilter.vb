@@ -129,7 +129,7 @@ Public Class Syntaxfilter
     End Sub
 
     Private Sub FilterSource(ByVal file As String)
-        Dim dirPath As String = file.Substring(0, file.LastIndexOf("\") + 1)
+        Dim dirPath As String = file.Substring(0, file.LastIndexOfAny("\/".ToCharArray) + 1)
         Dim sr As New StreamReader(file)
         Dim str As String
         Dim datei As String
@@ -284,7 +284,7 @@ Public Class Syntaxfilter
                     If str.EndsWith("#Ou.csl schreiben") Then
                         ' The path comes from the first selected file's folder, for example
                         ' C:\Mod\Gothic.src gives C:\Mod\Cutscene\OU.CSL.
-                        ou_file = OpenFileDialog1.FileName.Substring(0, OpenFileDialog1.FileName.LastIndexOf("\")) & "\Cutscene\OU.CSL"
+                        ou_file = OpenFileDialog1.FileName.Substring(0, OpenFileDialog1.FileName.LastIndexOfAny("\/".ToCharArray)) & "\Cutscene\OU.CSL"
                         status_main = MainStatus.oulist
                         StatusMain.Text = "schreibe " & ou_file
                         OuListe.Sort(gteKeyWord.Comparer)

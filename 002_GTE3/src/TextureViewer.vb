@@ -39,7 +39,7 @@ Public Class TextureViewer
         List.Enabled = IO.Directory.Exists(Path.Text)
         List.Nodes.Clear()
         If List.Enabled Then
-            List.Nodes.Add(Path.Text.Substring(Path.Text.LastIndexOf("\") + 1))
+            List.Nodes.Add(Path.Text.Substring(Path.Text.LastIndexOfAny("\/".ToCharArray) + 1))
             pushPathNodes(List.Nodes.Item(0), Path.Text)
         End If
     End Sub
@@ -49,7 +49,7 @@ Public Class TextureViewer
         Dim str As String
 
         For Each str In Directory.GetDirectories(path)
-            Path2 = str.Substring(str.LastIndexOf("\") + 1)
+            Path2 = str.Substring(str.LastIndexOfAny("\/".ToCharArray) + 1)
             tmpNode = parent.Nodes.Add(str, Path2, 0, 0)
             tmpNode.ToolTipText = str
             pushPathNodes(tmpNode, str)

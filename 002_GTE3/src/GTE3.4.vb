@@ -40,6 +40,7 @@ Partial Public Class GTE3
         Me.OutputListeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.QuestDiagramToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.TGAViewerToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.TGANachBMPToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.SimpleDialogToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.BearbeitenleisteToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.SuchenleisteToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
@@ -367,7 +368,7 @@ Partial Public Class GTE3
         '
         'ToolsToolStripMenuItem
         '
-        Me.ToolsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SyntaxfilterToolStripMenuItem, Me.AusgabeFilternToolStripMenuItem, Me.OutputListeToolStripMenuItem, Me.QuestDiagramToolStripMenuItem, Me.TGAViewerToolStripMenuItem, Me.ToolStripSeparator9, Me.ExternToolStripMenuItem})
+        Me.ToolsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SyntaxfilterToolStripMenuItem, Me.AusgabeFilternToolStripMenuItem, Me.OutputListeToolStripMenuItem, Me.QuestDiagramToolStripMenuItem, Me.TGAViewerToolStripMenuItem, Me.TGANachBMPToolStripMenuItem, Me.ToolStripSeparator9, Me.ExternToolStripMenuItem})
         Me.ToolsToolStripMenuItem.Name = "ToolsToolStripMenuItem"
         Me.ToolsToolStripMenuItem.Size = New System.Drawing.Size(44, 20)
         Me.ToolsToolStripMenuItem.Text = "&Tools"
@@ -405,6 +406,12 @@ Partial Public Class GTE3
         Me.TGAViewerToolStripMenuItem.Name = "TGAViewerToolStripMenuItem"
         Me.TGAViewerToolStripMenuItem.Size = New System.Drawing.Size(177, 22)
         Me.TGAViewerToolStripMenuItem.Text = "TGA-Viewer"
+        '
+        'TGANachBMPToolStripMenuItem
+        '
+        Me.TGANachBMPToolStripMenuItem.Name = "TGANachBMPToolStripMenuItem"
+        Me.TGANachBMPToolStripMenuItem.Size = New System.Drawing.Size(177, 22)
+        Me.TGANachBMPToolStripMenuItem.Text = "TGA nach BMP"
         '
         'SimpleDialogToolStripMenuItem
         '

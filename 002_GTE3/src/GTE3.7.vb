@@ -313,6 +313,10 @@ Ende:
         TextureViewer.Show()
     End Sub
 
+    Private Sub TGANachBMPToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TGANachBMPToolStripMenuItem.Click
+        Form1.Show()
+    End Sub
+
     Private Sub ExternToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExternToolStripMenuItem.Click
         ' Takes the program folder including its trailing backslash.
         Dim path As String = System.Windows.Forms.Application.ExecutablePath.Substring(0, System.Windows.Forms.Application.ExecutablePath.LastIndexOfAny("\/".ToCharArray) + 1)

@@ -19,6 +19,7 @@ Partial Class GTE3
     Friend WithEvents GOM As System.Windows.Forms.ToolStripTextBox
     Friend WithEvents ToolStripButton8 As System.Windows.Forms.ToolStripButton
     Friend WithEvents TGAViewerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TGANachBMPToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ExternToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SpeichernToolStripButton As System.Windows.Forms.ToolStripButton

@@ -135,7 +135,7 @@ Public Class SuchenInDateien
                 End If
                 If Treffer_Regex.Count > 0 Then
                     ' With replacing on, the line recorded is the already replaced text.
-                    Suchen.push(New gteFoundItem(File_Short, i, [String]))
+                    Suchen.push(New gteFoundItem(file, i, [String]))
                 End If
             Catch ex As Exception
                 MsgBox(ex.Message)

@@ -4,7 +4,7 @@ Imports System.IO
 Public Class Syntaxfilter
     Dim status_main As MainStatus
     Dim Dateiliste As ArrayList
-    Dim OuListe As ArrayList
+    Dim OuListe As New ArrayList
     Dim OU_t As ArrayList
     Dim OU_objects As Integer = 1
     Dim OU_itmcount As Integer

@@ -506,7 +506,7 @@ Friend Class gteKeyWordList
         ' Three positions are tried because of the offset above: the first match is usually at
         ' index - 1 after a miss, and at index after a hit. The empty middle branch keeps index
         ' when the entry at index itself matches. All tests are case-insensitive on both sides.
-        If Syntax.KeyList._List(index - 1).name.toupper.startswith(WordStart.ToUpper()) Then
+        If index > 0 AndAlso Syntax.KeyList._List(index - 1).name.toupper.startswith(WordStart.ToUpper()) Then
             index = index - 1
         ElseIf Syntax.KeyList._List(index).name.toupper.startswith(WordStart.ToUpper()) Then
         ElseIf Syntax.KeyList._List(index + 1).name.toupper.startswith(WordStart.ToUpper()) Then

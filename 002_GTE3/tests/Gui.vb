@@ -119,6 +119,22 @@ Friend Module Gui
         t.Start()
     End Sub
 
+    'Lässt die Nachrichtenschleife laufen, damit der Timer MenuEnabled die Menüs freigibt
+    Public Sub Settle()
+        Dim until As Date = Now.AddMilliseconds(300)
+        While Now < until
+            Application.DoEvents()
+            Thread.Sleep(10)
+        End While
+    End Sub
+
+    'Klickt einen Menüpunkt oder Knopf, wie ein Benutzer ihn anklickt, sobald er freigegeben ist
+    Public Sub Click(ByVal item As ToolStripItem)
+        Settle()
+        Assert.True(item.Enabled, item.Text & " ist gesperrt")
+        item.PerformClick()
+    End Sub
+
     'Führt action aus, sobald cond gilt
     Public Sub WhenTrue(ByVal cond As Func(Of Boolean), ByVal action As Action)
         Dim t As New Windows.Forms.Timer With {.Interval = 100}

@@ -16,7 +16,7 @@ Public Class SuchenTests
                             dlg.Filter.Text = "*.d"
                             dlg.Button2.PerformClick()
                         End Sub)
-               Editor.SuchenInDateienToolStripMenuItem.PerformClick()
+               Click(Editor.SuchenInDateienToolStripMenuItem)
                Dim results As ListView = Global.GTE3.My.MyProject.Forms.SuchenInDateienErgebnisse.Ausgabe
                Dim rows = results.Items.Cast(Of ListViewItem).Select(Function(r) r.Text & "|" & r.SubItems(2).Text & "|" & r.SubItems(3).Text).OrderBy(Function(r) r).ToList()
                Assert.Equal({"B_Bau.d|0|var int Bau_Zähler;", "DIA_Bau.d|1|func void DIA_Bau_Info()"}, rows)

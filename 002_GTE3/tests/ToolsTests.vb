@@ -28,7 +28,7 @@ Public Class ToolsTests
                             filter.start.PerformClick()
                             WhenTrue(Function() filter.abbort.Text = "Beenden", Sub() filter.abbort.PerformClick())
                         End Sub)
-               Editor.SyntaxfilterToolStripMenuItem.PerformClick()
+               Click(Editor.SyntaxfilterToolStripMenuItem)
                Assert.Contains("INSTANCE DIA_Bau_Hallo (C_Info) {", Editor.KeyWordListe.Items.Cast(Of String))
            End Sub)
         Dim csl As String = IO.File.ReadAllText(IO.Path.Combine(IO.Path.GetDirectoryName(src), "Cutscene", "OU.CSL"))
@@ -45,12 +45,12 @@ Public Class ToolsTests
         Ui(Sub()
                Dim mark As Integer = LogMark()
                Editor.FileList.open(file)
-               Editor.AusgabeFilternToolStripMenuItem.PerformClick()
+               Click(Editor.AusgabeFilternToolStripMenuItem)
                Assert.Contains("FUNC VOID DIA_Bau_Hallo_info () {", Editor.KeyWordListe.Items.Cast(Of String))
                NoFault(mark)
 
                Settings.Output_Path = speech
-               Editor.OutputListeToolStripMenuItem.PerformClick()
+               Click(Editor.OutputListeToolStripMenuItem)
                Dim rows = Global.GTE3.My.MyProject.Forms.Output_Liste.Ausgabe.Items.Cast(Of ListViewItem).
                    Where(Function(r) r.Text.StartsWith("DIA_Bau_Hallo_")).
                    Select(Function(r) r.Text & "|" & r.SubItems(1).Text & "|" & r.SubItems(2).Text).ToList()
@@ -77,7 +77,7 @@ Public Class ToolsTests
             Ui(Sub()
                    Dim mark As Integer = LogMark()
                    Settings.FilterFile = src
-                   Editor.ExternToolStripMenuItem.PerformClick()
+                   Click(Editor.ExternToolStripMenuItem)
                    NoFault(mark)
                End Sub)
             Dim csl As String = Path.Combine(game, "Scripts", "Content", "Cutscene", "OU.CSL")
@@ -96,7 +96,7 @@ Public Class ToolsTests
         Dim bmp As String = IO.Path.ChangeExtension(tga, ".bmp")
         Ui(Sub()
                Dim mark As Integer = LogMark()
-               Editor.TGANachBMPToolStripMenuItem.PerformClick()
+               Click(Editor.TGANachBMPToolStripMenuItem)
                Dim form1 As Global.GTE3.Form1 = Global.GTE3.My.MyProject.Forms.Form1
                OnDialog(Sub(d) ChooseFile(d, tga))
                form1.Button1.PerformClick()

@@ -65,7 +65,7 @@ Namespace Global.AxCodeMax3
             End Set
         End Property
 
-        'Zuweisen des ganzen Textes ist keine Änderung
+        'Zuweisen des ganzen Textes ist keine Änderung und beginnt einen neuen Verlauf
         Public Overrides Property Text() As String
             Get
                 Return MyBase.Text
@@ -77,13 +77,58 @@ Namespace Global.AxCodeMax3
                 Finally
                     _setting = False
                 End Try
+                _undo.Clear()
+                _redo.Clear()
             End Set
         End Property
 
         Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)
             MyBase.OnTextChanged(e)
+            If Not _setting AndAlso Not _restoring AndAlso MyBase.Text <> _last Then
+                _undo.Push(_last)
+                _redo.Clear()
+            End If
+            _last = MyBase.Text
             If Not _setting Then RaiseEvent Change(Me, e)
         End Sub
+
+        'Rückgängig und Wiederholen über Textstände
+        Private _undo As New Stack(Of String)
+        Private _redo As New Stack(Of String)
+        Private _last As String = ""
+        Private _restoring As Boolean
+
+        Private Sub Restore(ByVal from As Stack(Of String), ByVal [to] As Stack(Of String))
+            If from.Count = 0 Then Exit Sub
+            [to].Push(MyBase.Text)
+            _restoring = True
+            Try
+                MyBase.Text = from.Pop()
+            Finally
+                _restoring = False
+            End Try
+            [Select](MyBase.Text.Length, 0)
+        End Sub
+
+        Public Shadows Sub Undo()
+            Restore(_undo, _redo)
+        End Sub
+
+        Public Shadows Sub Redo()
+            Restore(_redo, _undo)
+        End Sub
+
+        Public Shadows ReadOnly Property CanUndo() As Boolean
+            Get
+                Return _undo.Count > 0
+            End Get
+        End Property
+
+        Public Shadows ReadOnly Property CanRedo() As Boolean
+            Get
+                Return _redo.Count > 0
+            End Get
+        End Property
 
         'Gesetzter Text bleibt markiert
         Public Property SelText() As String
@@ -146,6 +191,11 @@ Namespace Global.AxCodeMax3
                 Return Enabled AndAlso Clipboard.ContainsText
             End Get
         End Property
+
+        'Fügt den Text der Zwischenablage ein (ohne die Formatierung, die RichTextBox mitbrächte)
+        Public Shadows Sub Paste()
+            SelectedText = Clipboard.GetText()
+        End Sub
 
         Public Sub OpenFile(ByVal path As String)
             Text = File.ReadAllText(path, System.Text.Encoding.Default)

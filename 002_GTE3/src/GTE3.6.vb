@@ -301,11 +301,11 @@ Partial Public Class GTE3
 	End Sub
 
 	Private Sub WorldOfGothicdeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WorldOfGothicdeToolStripMenuItem.Click
-		System.Diagnostics.Process.Start("http://forum.worldofplayers.de/forum/forumdisplay.php?f=104")
+		openExtern("http://forum.worldofplayers.de/forum/forumdisplay.php?f=104")
 	End Sub
 
 	Private Sub EditingWikiToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditingWikiToolStripMenuItem.Click
-		System.Diagnostics.Process.Start("http://wiki.worldofgothic.de/")
+		openExtern("http://wiki.worldofgothic.de/")
 	End Sub
 
 	Private Sub SuchenInDateienToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SuchenInDateienToolStripMenuItem.Click, SuchenInDateienToolStripButton.Click

@@ -171,8 +171,20 @@ Ende:
 #End Region
 
 #Region "Sonstiges"
+    ''' <summary>
+    ''' Opens an address or a file with the program the system assigns to it. Mono cannot hand a
+    ''' document or URL to the desktop itself, so there xdg-open does it.
+    ''' </summary>
+    Public Shared Sub openExtern(ByVal target As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Process.Start("xdg-open", """" & target & """")
+        Else
+            Process.Start(target)
+        End If
+    End Sub
+
     Private Sub GothicOpenModToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GothicOpenModToolStripMenuItem.Click
-        System.Diagnostics.Process.Start("http://forum.worldofplayers.de/forum/forumdisplay.php?f=462")
+        openExtern("http://forum.worldofplayers.de/forum/forumdisplay.php?f=462")
     End Sub
 
     ''' <summary>

@@ -323,6 +323,9 @@ Public Class gteFileList
     Public Sub close()
         Debug.pushMsg("gteFileList close", Debug.MsgType.Info)
         Dim _fileObj As gteFile = _aktFile
+        ' The focus goes to the editor first: under Mono, removing the tab page that holds the
+        ' focus fails when it is the last one.
+        _cmax.Select()
         ' Deselecting before Dispose lets the TabControl move to another tab. When none remains,
         ' the editor is cleared and disabled.
         TabControl.DeselectTab(_aktFile.TabPage)
@@ -337,6 +340,7 @@ Public Class gteFileList
     Public Sub closeAll()
         Debug.pushMsg("gteFileList close all", Debug.MsgType.Info)
         ' Drops all files and their unstored text without saving.
+        _cmax.Select()
         _List.Clear()
         TabControl.TabPages.Clear()
         _cmax.Text = ""

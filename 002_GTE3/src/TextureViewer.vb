@@ -39,7 +39,7 @@ Public Class TextureViewer
         List.Enabled = IO.Directory.Exists(Path.Text)
         List.Nodes.Clear()
         If List.Enabled Then
-            List.Nodes.Add(Path.Text.Substring(Path.Text.LastIndexOfAny("\/".ToCharArray) + 1))
+            List.Nodes.Add(Path.Text.Substring(Path.Text.LastIndexOfAny("\/".ToCharArray) + 1)).ToolTipText = Path.Text
             pushPathNodes(List.Nodes.Item(0), Path.Text)
         End If
     End Sub
@@ -305,7 +305,7 @@ Public Class TextureViewer
     End Function
 
     Private Sub Ausgabe_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Ausgabe.DoubleClick
-        System.Diagnostics.Process.Start(Ausgabe.SelectedItems(0).ToolTipText)
+        GTE3.openExtern(Ausgabe.SelectedItems(0).ToolTipText)
     End Sub
 
 End Class

@@ -12,6 +12,9 @@ Friend Module Gui
     Private _main As Form
     Private _agent As Agent
     Private ReadOnly _lock As New Object
+    'Wartende Dialog-Antworten und schon beantwortete Dialoge
+    Private ReadOnly _pending As New List(Of Windows.Forms.Timer)
+    Private ReadOnly _answered As New List(Of Form)
 
     'Im Editor-Domain: führt eine Testmethode aus und gibt den Fehler als Text zurück
     Public Class Agent
@@ -77,8 +80,15 @@ Friend Module Gui
         Main.Invoke(CType(Sub()
                               Try
                                   action()
+                                  ' Every dialog a test waits for has come while action ran.
+                                  If _pending.Count > 0 Then Throw New Exception("Erwarteter Dialog kam nicht")
                               Catch ex As Exception
                                   err = ex
+                              Finally
+                                  For Each t As Windows.Forms.Timer In _pending
+                                      t.Dispose()
+                                  Next
+                                  _pending.Clear()
                               End Try
                           End Sub, MethodInvoker))
         If err IsNot Nothing Then Throw New Exception(err.Message, err)
@@ -106,17 +116,14 @@ Friend Module Gui
 
     'Beantwortet den nächsten modalen Dialog, sobald er offen ist
     Public Sub OnDialog(ByVal answer As Action(Of Form))
-        Dim t As New Windows.Forms.Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms
-                                   If f.Modal AndAlso f.Visible Then
-                                       t.Dispose()
-                                       answer(f)
-                                       Exit Sub
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
+        ' A dialog shown again (the designer's file dialogs are reused) is new once it was hidden.
+        WhenTrue(Function() _answered.RemoveAll(Function(f) Not f.Visible) >= 0 AndAlso
+                     Application.OpenForms.Cast(Of Form).Any(Function(f) f.Modal AndAlso f.Visible AndAlso Not _answered.Contains(f)),
+                 Sub()
+                     Dim dialog As Form = Application.OpenForms.Cast(Of Form).First(Function(f) f.Modal AndAlso f.Visible AndAlso Not _answered.Contains(f))
+                     _answered.Add(dialog)
+                     answer(dialog)
+                 End Sub)
     End Sub
 
     'Lässt die Nachrichtenschleife laufen, damit der Timer MenuEnabled die Menüs freigibt
@@ -141,9 +148,11 @@ Friend Module Gui
         AddHandler t.Tick, Sub()
                                If cond() Then
                                    t.Dispose()
+                                   _pending.Remove(t)
                                    action()
                                End If
                            End Sub
+        _pending.Add(t)
         t.Start()
     End Sub
 

@@ -1,0 +1,1 @@
+B_GivePlayerXP (XP_Ambient);

@@ -339,7 +339,8 @@ Public Class gteFileList
 
     Public Sub closeAll()
         Debug.pushMsg("gteFileList close all", Debug.MsgType.Info)
-        ' Drops all files and their unstored text without saving.
+        ' Drops all files and their unstored text without saving. The editor takes the focus
+        ' first, as in close.
         _cmax.Select()
         _List.Clear()
         TabControl.TabPages.Clear()

@@ -21,7 +21,8 @@ Public Class ViewerTests
     Private Shared Function Pixels(ByVal bmp As Bitmap) As String
         Dim rows As New List(Of String)
         For y As Integer = 0 To bmp.Height - 1
-            rows.Add(String.Join(",", Enumerable.Range(0, bmp.Width).Select(Function(x) Hex(bmp.GetPixel(x, y).ToArgb))))
+            Dim row As Integer = y
+            rows.Add(String.Join(",", Enumerable.Range(0, bmp.Width).Select(Function(x) Hex(bmp.GetPixel(x, row).ToArgb))))
         Next
         Return String.Join("/", rows)
     End Function

@@ -116,15 +116,20 @@ Friend Module Gui
 
     'Beantwortet den nächsten modalen Dialog, sobald er offen ist
     Public Sub OnDialog(ByVal answer As Action(Of Form))
-        ' A dialog shown again (the designer's file dialogs are reused) is new once it was hidden.
-        WhenTrue(Function() _answered.RemoveAll(Function(f) Not f.Visible) >= 0 AndAlso
-                     Application.OpenForms.Cast(Of Form).Any(Function(f) f.Modal AndAlso f.Visible AndAlso Not _answered.Contains(f)),
+        WhenTrue(Function() NewDialog() IsNot Nothing,
                  Sub()
-                     Dim dialog As Form = Application.OpenForms.Cast(Of Form).First(Function(f) f.Modal AndAlso f.Visible AndAlso Not _answered.Contains(f))
+                     Dim dialog As Form = NewDialog()
                      _answered.Add(dialog)
                      answer(dialog)
                  End Sub)
     End Sub
+
+    'Der offene modale Dialog, der noch keine Antwort hat
+    Private Function NewDialog() As Form
+        ' A dialog shown again (the designer's file dialogs are reused) is new once it was hidden.
+        _answered.RemoveAll(Function(f) Not f.Visible)
+        Return Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not _answered.Contains(f))
+    End Function
 
     'Lässt die Nachrichtenschleife laufen, damit der Timer MenuEnabled die Menüs freigibt
     Public Sub Settle()

@@ -254,6 +254,19 @@ Partial Public Class GTE3
             ' Setting Dock to None in InitializeComponent lays the right-hand strip out
             ' horizontally under Mono, where it would take the editor's whole width.
             ToolStrip2.LayoutStyle = ToolStripLayoutStyle.VerticalStackWithOverflow
+            ' Mono keeps the strip's horizontal width until the width is set again.
+            ToolStrip2.Width = 113
+            ' Mono sizes an empty tool strip text box by its text, down to 0 px.
+            FindText.TextBox.MinimumSize = New Size(100, 0)
+            GOM.TextBox.MinimumSize = New Size(109, 0)
+            ' Mono gives each top strip a row of its own while the panel is still narrow at its
+            ' first layout, and ignores Location; added again, the strips share one row.
+            For Each strip As ToolStrip In New ToolStrip() {ToolStrip1, ToolStrip3, ToolStrip4}
+                If ToolStripContainer1.TopToolStripPanel.Contains(strip) Then
+                    ToolStripContainer1.TopToolStripPanel.Controls.Remove(strip)
+                    ToolStripContainer1.TopToolStripPanel.Controls.Add(strip)
+                End If
+            Next
 
             ShowWhiteSpaceToolStripMenuItem.Checked = My.Settings.ShowWhiteSpace
             Ausgabe.DisplayWhitespace = My.Settings.ShowWhiteSpace

@@ -12,4 +12,20 @@ Public Class StartTests
                NoFault(mark)
            End Sub)
     End Sub
+
+    'Jede Leiste mit allen Elementen sichtbar in ihrem Bereich, das Suchfeld nicht 0 px breit
+    <Fact>
+    Public Sub ToolStripsShowAllItemsInTheirPanels()
+        If Remote() Then Return
+        Ui(Sub()
+               For Each strip As ToolStrip In {Editor.ToolStrip1, Editor.ToolStrip3, Editor.ToolStrip4, Editor.ToolStrip2}
+                   Assert.True(strip.Parent.ClientRectangle.Contains(strip.Bounds), strip.Name & " " & strip.Bounds.ToString())
+                   For Each item As ToolStripItem In strip.Items
+                       Assert.True(item.Visible AndAlso New Drawing.Rectangle(Drawing.Point.Empty, strip.Size).Contains(item.Bounds), strip.Name & ": " & item.Text)
+                   Next
+               Next
+               Assert.True(Editor.FindText.Width >= 100)
+               Assert.True(Editor.GOM.Width >= 100)
+           End Sub)
+    End Sub
 End Class

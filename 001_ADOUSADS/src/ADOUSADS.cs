@@ -55,7 +55,8 @@ namespace ADOUSADS
                 return;
             }
 
-            StreamReader sr = new StreamReader(file[0].DirectoryName + "\\" + file[0].Name, System.Text.Encoding.Default);
+            // The scripts and OU.CSL are Windows-1252 text, as the editor saves them.
+            StreamReader sr = new StreamReader(file[0].DirectoryName + "\\" + file[0].Name, System.Text.Encoding.GetEncoding(1252));
             {
                 OUInfo ouinfo;
                 //RegEx aufbauen
@@ -65,7 +66,7 @@ namespace ADOUSADS
                 int pos = 0;
                 foreach (FileInfo f in file)
                 {
-                    sr = new StreamReader(f.DirectoryName + "\\" + f.Name, System.Text.Encoding.Default);
+                    sr = new StreamReader(f.DirectoryName + "\\" + f.Name, System.Text.Encoding.GetEncoding(1252));
                     inhalt = sr.ReadToEnd();
                     if (f.Name.ToLower() == "svm.d")
                     {
@@ -173,7 +174,7 @@ namespace ADOUSADS
             // instead of loading stale subtitles.
             if (File.Exists(PfadOU + "\\Content\\Cutscene\\OU.BIN") == true) { File.Delete(PfadOU + "\\Content\\Cutscene\\OU.BIN"); }
             //Vorhandenes File oeffnen
-            using (StreamWriter sw_ou_ini = new StreamWriter(PfadOU + "\\Content\\Cutscene\\OU.CSL", false, System.Text.Encoding.Default))
+            using (StreamWriter sw_ou_ini = new StreamWriter(PfadOU + "\\Content\\Cutscene\\OU.CSL", false, System.Text.Encoding.GetEncoding(1252)))
             {
                 //Header schreiben
                 sw_ou_ini.Write(

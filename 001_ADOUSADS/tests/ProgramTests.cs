@@ -1,6 +1,7 @@
 using System;
 using System.Diagnostics;
 using System.IO;
+using System.Text;
 using System.Text.RegularExpressions;
 using Xunit;
 
@@ -46,8 +47,10 @@ namespace ADOUSADS.Tests
                 "func void DIA_Bau_Hallo_Info()\n{\n" +
                 "\tAI_Output (self, other, \"DIA_Bau_Hallo_15_00\"); //Hallo Bauer\n" +
                 "\tAI_Output(other, self, \"DIA_Bau_Hallo_01_01\"); //Was willst du?\n};\n");
+            // Scripts and OU.CSL are Windows-1252: the umlaut keeps its byte, no byte-order mark comes first.
+            var ansi = Encoding.GetEncoding(1252);
             File.WriteAllText(Path.Combine(dir, "Content", "Story", "svm.d"),
-                "instance SVM_1 (C_SVM)\n{\n\tSmalltalk01 = \"SVM_1_Smalltalk01\"; //Schönes Wetter heute\n};\n");
+                "instance SVM_1 (C_SVM)\n{\n\tSmalltalk01 = \"SVM_1_Smalltalk01\"; //Schönes Wetter heute\n};\n", ansi);
             string bin = Path.Combine(dir, "Content", "Cutscene", "OU.BIN");
             File.WriteAllText(bin, "alt");
 
@@ -55,8 +58,8 @@ namespace ADOUSADS.Tests
 
             Assert.Contains("3 Untertitel erstellt!", output);
             Assert.False(File.Exists(bin));
-            string csl = File.ReadAllText(Path.Combine(dir, "Content", "Cutscene", "OU.CSL"));
-            Assert.StartsWith("ZenGin Archive", csl.TrimStart('\uFEFF'));
+            string csl = ansi.GetString(File.ReadAllBytes(Path.Combine(dir, "Content", "Cutscene", "OU.CSL")));
+            Assert.StartsWith("ZenGin Archive", csl);
             Assert.Contains("objects 10\r\n", csl);
             Assert.Contains("NumOfItems=int:3\r\n", csl);
             Assert.Equal(3, Regex.Matches(csl, @"\[% zCCSBlock 0 \d+\]").Count);

@@ -45,4 +45,21 @@ Public Class CompletionTests
                Assert.Equal("", Editor.WE.Text)
            End Sub)
     End Sub
+
+    'Mit Umschalttaste (Großbuchstaben, _) bekommt der Editor den reinen Tastencode
+    <Fact>
+    Public Sub KeysWithShiftReachTheEditor()
+        If Remote() Then Return
+        Ui(Sub()
+               Click(Editor.NeuToolStripMenuItem)
+               Editor.Ausgabe.SelText = "x = AI_Outp"
+               Editor.Ausgabe.SelStart = Editor.Ausgabe.Text.Length
+               Raise(Editor.Ausgabe, "OnKeyDown", New KeyEventArgs(Keys.Shift Or Keys.P))
+               Raise(Editor.Ausgabe, "OnKeyUp", New KeyEventArgs(Keys.Shift Or Keys.P))
+               Assert.Equal("AI_Output", Editor.WE.Text)
+               Raise(Editor.Ausgabe, "OnKeyDown", New KeyEventArgs(Keys.Shift Or Keys.F12))
+               Raise(Editor.Ausgabe, "OnKeyUp", New KeyEventArgs(Keys.Shift Or Keys.F12))
+               Assert.Equal("x = AI_Output", Editor.Ausgabe.Text)
+           End Sub)
+    End Sub
 End Class

@@ -161,4 +161,21 @@ Public Class DateiTests
                Assert.Same(Global.GTE3.Syntax.IniFile, Editor.Ausgabe.Language)
            End Sub)
     End Sub
+
+    'Scripts sind Windows-1252: Umlaute bleiben beim Speichern dieselben Bytes, ohne BOM
+    <Fact>
+    Public Sub SpeichernKeepsWindows1252Umlauts()
+        If Remote() Then Return
+        Dim ansi As Text.Encoding = Text.Encoding.GetEncoding(1252)
+        Dim a As String = TempFile("Umlaut.d", "")
+        IO.File.WriteAllBytes(a, ansi.GetBytes("//Schön, Bär" & vbLf))
+        Ui(Sub()
+               Editor.FileList.open(a)
+               Assert.Equal("//Schön, Bär" & vbLf, Editor.Ausgabe.Text)
+               Editor.Ausgabe.SelStart = Editor.Ausgabe.Text.Length
+               Editor.Ausgabe.SelText = "var int x;"
+               Click(Editor.SpeichernToolStripMenuItem)
+           End Sub)
+        Assert.Equal(ansi.GetBytes("//Schön, Bär" & vbLf & "var int x;"), IO.File.ReadAllBytes(a))
+    End Sub
 End Class

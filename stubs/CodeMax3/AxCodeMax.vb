@@ -197,12 +197,13 @@ Namespace Global.AxCodeMax3
             SelectedText = Clipboard.GetText()
         End Sub
 
+        'Die Scripts sind ANSI-Text (Windows-1252) und werden Byte für Byte zurückgeschrieben, ohne BOM
         Public Sub OpenFile(ByVal path As String)
-            Text = File.ReadAllText(path, System.Text.Encoding.Default)
+            Text = File.ReadAllText(path, System.Text.Encoding.GetEncoding(1252))
         End Sub
 
         Public Overloads Sub SaveFile(ByVal path As String, ByVal options As Integer)
-            File.WriteAllText(path, MyBase.Text, System.Text.Encoding.Default)
+            File.WriteAllText(path, MyBase.Text, System.Text.Encoding.GetEncoding(1252))
         End Sub
 
         Private Shared Function IsWordChar(ByVal c As Char) As Boolean
@@ -335,8 +336,9 @@ Namespace Global.AxCodeMax3
             Return CShort(If(e.Shift, 1, 0) Or If(e.Control, 2, 0) Or If(e.Alt, 4, 0))
         End Function
 
+        'Der Editor bekommt den Windows-Tastencode ohne Umschalttasten (KeyValue trägt sie unter Mono mit)
         Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
-            RaiseEvent KeyDownEvent(Me, New ICodeMaxEvents_KeyDownEvent(CShort(e.KeyValue), Shift(e)))
+            RaiseEvent KeyDownEvent(Me, New ICodeMaxEvents_KeyDownEvent(CShort(e.KeyCode), Shift(e)))
             MyBase.OnKeyDown(e)
         End Sub
 
@@ -350,7 +352,7 @@ Namespace Global.AxCodeMax3
         End Sub
 
         Protected Overrides Sub OnKeyUp(ByVal e As KeyEventArgs)
-            RaiseEvent KeyUpEvent(Me, New ICodeMaxEvents_KeyUpEvent(CShort(e.KeyValue), Shift(e)))
+            RaiseEvent KeyUpEvent(Me, New ICodeMaxEvents_KeyUpEvent(CShort(e.KeyCode), Shift(e)))
             MyBase.OnKeyUp(e)
         End Sub
 

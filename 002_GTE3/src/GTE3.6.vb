@@ -328,12 +328,15 @@ Partial Public Class GTE3
 			DFile.FileName = My.Settings.FilterFile
 		End If
 		If (DFile.ShowDialog = Windows.Forms.DialogResult.OK) Then
+			Dim otherFolder As Boolean = DFile.FileName <> My.Settings.FilterFile
 			My.Settings.FilterFile = DFile.FileName
 			My.Settings.Save()
 			' Substring from LastIndexOf keeps the leading backslash, for example
-			' "C:\Mod\Gothic.src" gives "\Gothic.src". If the label already shows that name, the
-			' method returns and the tree isn't rebuilt.
+			' "C:\Mod\Gothic.src" gives "\Gothic.src". If the label already shows that name, it
+			' raises no TextChanged, so a list of that name in another folder rebuilds the tree here;
+			' the same list again leaves the tree as it is.
 			If Label1.Text = DFile.FileName.Substring(DFile.FileName.LastIndexOfAny("\/".ToCharArray)) Then
+				If otherFolder Then Label1_TextChanged(sender, e)
 				Exit Sub
 			End If
 			Label1.Text = DFile.FileName.Substring(DFile.FileName.LastIndexOfAny("\/".ToCharArray))
@@ -342,7 +345,7 @@ Partial Public Class GTE3
 
 	Private Sub Label1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles Label1.LinkClicked
 		Try
-			If My.Settings.FilterFile Is Nothing Then Exit Sub
+			If My.Settings.FilterFile = "" Then Exit Sub
 			' Dir returns "" for a missing file, so only existing lists are opened. Any exception
 			' goes to the Debug window instead of reaching the user as an unhandled error.
 			If Not Dir(My.Settings.FilterFile) = "" Then

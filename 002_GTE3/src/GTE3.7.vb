@@ -173,11 +173,12 @@ Ende:
 #Region "Sonstiges"
     ''' <summary>
     ''' Opens an address or a file with the program the system assigns to it. Mono cannot hand a
-    ''' document or URL to the desktop itself, so there xdg-open does it.
+    ''' document or URL to the desktop itself, so there xdg-open does it, with a file path's
+    ''' backslashes turned into slashes.
     ''' </summary>
     Public Shared Sub openExtern(ByVal target As String)
         If Environment.OSVersion.Platform = PlatformID.Unix Then
-            Process.Start("xdg-open", """" & target & """")
+            Process.Start("xdg-open", """" & target.Replace("\", "/") & """")
         Else
             Process.Start(target)
         End If

@@ -248,7 +248,7 @@ Public Class gteFileList
     Public Sub open(ByVal _file As String)
         Debug.pushMsg("gteFileList open file", Debug.MsgType.Info)
         ' A missing file still gets a tab, but nothing is loaded from disk.
-        If Dir(_file) Is Nothing Then
+        If Dir(_file) = "" Then
             openInvalidFile(_file)
             Exit Sub
         End If

@@ -150,12 +150,17 @@ Public Class Syntaxfilter
                 ElseIf str.Substring(str.Length - 4).ToLower = ".src" Then
                     datei = Dir(dirPath & str)
                     Dim path As String = str.Substring(0, str.LastIndexOf("\") + 1)
+                    ' Dir has one enumeration for the whole program, so the matches are taken
+                    ' before the nested source files are read recursively; their entries go into
+                    ' the same list.
+                    Dim nested As New List(Of String)
                     Do While datei <> ""
-                        ' Nested source files are read recursively, and their entries go into the
-                        ' same list.
-                        FilterSource(dirPath & path & datei)
+                        nested.Add(dirPath & path & datei)
                         datei = Dir()
                     Loop
+                    For Each nestedFile As String In nested
+                        FilterSource(nestedFile)
+                    Next
                 End If
             End If
         End While

@@ -5,10 +5,14 @@ Public Class ToolsTests
         vbTab & "AI_Output(self, other, ""DIA_Bau_Hallo_15_00""); //Hallo Bauer" & vbLf &
         vbTab & "AI_Output(other, self, ""DIA_Bau_Hallo_01_01""); //Was willst du?" & vbLf & "};" & vbLf
 
-    'Gothic-Ordner: Scripts\Content\Gothic.src nennt Story\*.d, dazu Content\Cutscene
+    'Gothic-Ordner: Scripts\Content\Gothic.src nennt AI\Fight.src und Story\*.d, dazu Content\Cutscene
     Private Function MakeMod() As String
-        Dim src As String = TempFile("Gothic.src", "Story\*.d" & vbCrLf)
+        Dim src As String = TempFile("Gothic.src", "AI\Fight.src" & vbCrLf & "Story\*.d" & vbCrLf)
         Dim content As String = IO.Path.GetDirectoryName(src)
+        Directory.CreateDirectory(IO.Path.Combine(content, "AI"))
+        IO.File.WriteAllText(IO.Path.Combine(content, "AI", "Fight.src"), "*.d" & vbCrLf)
+        IO.File.WriteAllText(IO.Path.Combine(content, "AI", "B_Fight.d"), "FUNC VOID B_Fight ()" & vbLf & "{" & vbLf &
+            vbTab & "AI_Output(self, other, ""B_Fight_15_00""); //Zieh!" & vbLf & "};" & vbLf)
         Directory.CreateDirectory(IO.Path.Combine(content, "Story"))
         Directory.CreateDirectory(IO.Path.Combine(content, "Cutscene"))
         IO.File.WriteAllText(IO.Path.Combine(content, "Story", "DIA_Bau.d"), Dialog)
@@ -30,9 +34,12 @@ Public Class ToolsTests
                         End Sub)
                Click(Editor.SyntaxfilterToolStripMenuItem)
                Assert.Contains("INSTANCE DIA_Bau_Hallo (C_Info) {", Editor.KeyWordListe.Items.Cast(Of String))
+               Assert.Contains("FUNC VOID B_Fight () {", Editor.KeyWordListe.Items.Cast(Of String))
+               NoFault(mark)
            End Sub)
         Dim csl As String = IO.File.ReadAllText(IO.Path.Combine(IO.Path.GetDirectoryName(src), "Cutscene", "OU.CSL"))
-        Assert.Contains("NumOfItems=int:2" & vbLf, csl)
+        Assert.Contains("NumOfItems=int:3" & vbLf, csl)
+        Assert.Contains("text=string:Zieh!", csl)
         Assert.Contains("blockName=string:DIA_Bau_Hallo_15_00" & vbLf, csl)
         Assert.Contains("text=string:Was willst du?", csl)
     End Sub

@@ -77,7 +77,7 @@ Public Class ViewerTests
                Raise(viewer.Ausgabe, "OnDoubleClick", EventArgs.Empty)
                viewer.Close()
            End Sub)
-        WaitFor(Function() IO.File.ReadAllText(opened).Contains("Wand.tga"))
+        WaitFor(Function() IO.File.ReadAllText(opened).Contains(Path.Combine(root, "Wand.tga")))
     End Sub
 
     <Fact>

@@ -66,6 +66,7 @@ namespace ADOUSADS
                 int pos = 0;
                 foreach (FileInfo f in file)
                 {
+                    sr.Close();
                     sr = new StreamReader(f.DirectoryName + "\\" + f.Name, System.Text.Encoding.GetEncoding(1252));
                     inhalt = sr.ReadToEnd();
                     if (f.Name.ToLower() == "svm.d")
@@ -145,9 +146,11 @@ namespace ADOUSADS
                                         pos++;
                                     }
                                     ouinfo.Name = sName.ToString();
-                                    // Jumps past the closing quote plus two more characters, so
-                                    // text placed right after the name string is not examined.
-                                    pos += 3;
+                                    // With the step at the end of the loop this jumps past the closing
+                                    // quote plus two more characters, so text placed right after the
+                                    // name string is not examined, and a newline right after ");" still
+                                    // ends the scan.
+                                    pos += 2;
                                 }
                                 else if (ouinfo.Name != "" && inhalt[pos] == '/' && inhalt[pos+1] == '/')
                                 {

@@ -99,7 +99,7 @@ Public Class Form1
             If TgaHd.ColorMapType = 1 Then ' if palette read palette (size = pixels * pixel bytes)
                 Select Case TgaHd.ColorMapBits ' Not speced but some old targa files have odd bit depths
                     Case 8 : ReDim cmap(0 To TgaHd.ColorMapLength * 1 - 1)
-                    Case 16 : ReDim cmap(0 To TgaHd.ColorMapLength * 2 - 1)
+                    Case 15, 16 : ReDim cmap(0 To TgaHd.ColorMapLength * 2 - 1)
                     Case 24 : ReDim cmap(0 To TgaHd.ColorMapLength * 3 - 1)
                     Case 32 : ReDim cmap(0 To TgaHd.ColorMapLength * 4 - 1)
                 End Select

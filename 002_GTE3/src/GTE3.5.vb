@@ -16,8 +16,13 @@ Partial Public Class GTE3
                         Select Case MsgBox("Soll die Datei" & vbLf & FileList.aktFile.file & vbLf & "gespeichert werden?", MsgBoxStyle.Question Or MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.Critical Or MsgBoxStyle.OkCancel)
                             Case MsgBoxResult.Yes
                                 ' Goes through save, so an untitled file (noName) gets the Save As
-                                ' dialog instead of a direct write.
+                                ' dialog instead of a direct write. A file still unsaved afterwards,
+                                ' e.g. when that dialog is cancelled, keeps the form open.
                                 save(sender, e)
+                                If FileList.aktFile.Saved <> gteFile.SaveState.saved Then
+                                    e.Cancel = True
+                                    Exit Sub
+                                End If
                             Case MsgBoxResult.Cancel
                                 ' Setting e.Cancel keeps the form open, and Exit Sub stops
                                 ' prompting for the remaining tabs.

@@ -371,7 +371,7 @@ Partial Public Class GTE3
 				.Nodes.Clear()
 				Dim path As String = My.Settings.FilterFile.Substring(0, My.Settings.FilterFile.LastIndexOfAny("\/".ToCharArray))
 
-				Dim stream As New System.IO.StreamReader(My.Settings.FilterFile)
+				Using stream As New System.IO.StreamReader(My.Settings.FilterFile)
 				Dim line As String = ""
 				While Not stream.EndOfStream
 					line = stream.ReadLine()
@@ -381,7 +381,7 @@ Partial Public Class GTE3
 						FileViewAddLineStatement(My.Settings.FilterFile.Substring(0, My.Settings.FilterFile.LastIndexOfAny("\/".ToCharArray) + 1), line)
 					End If
 				End While
-				stream.Close()
+				End Using
 
 				' The tree is sorted only after all lines are read, so it doesn't follow the line
 				' order of the source list.
@@ -431,9 +431,9 @@ Partial Public Class GTE3
 			FileViewAddLineStatement(path & spath, statement.Substring(statement.IndexOf("\") + 1), node)
 		Else
 			' Dir() without arguments continues the last pattern, so no other Dir call may run
-			' inside this loop.
+			' inside this loop. Dir gives "" once no file is left, or when none matches.
 			Dim file As String = Dir(path & statement)
-			Do Until file Is Nothing
+			Do Until file = ""
 				If Not parent Is Nothing Then
 					Dim ctn As TreeNode = Nothing
 					Dim tnt As TreeNode = Nothing
@@ -530,7 +530,7 @@ Partial Public Class GTE3
 			AusgabeWEprovozieren = False
 			Exit Sub
 		End If
-		If ((e.keyAscii > 65 And e.keyAscii < 90) Or (e.keyAscii > 97 Or e.keyAscii < 122)) = False Then
+		If ((e.keyAscii >= 65 And e.keyAscii <= 90) Or (e.keyAscii >= 97 And e.keyAscii <= 122)) = False Then
 			AusgabeWEunterdrücken = True
 		End If
 	End Sub

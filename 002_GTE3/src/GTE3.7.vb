@@ -122,7 +122,7 @@ Ende:
         ' The file path is rebuilt from the button text, so it must match the file name loaded in
         ' loadSdText.
         Try
-            Dim obj As New StreamReader(CStr(My.Application.Info.DirectoryPath & "\SdTexte\" & sender.Text & ".d"))
+            Dim obj As New StreamReader(CStr(My.Application.Info.DirectoryPath & "\SdTexte\" & sender.Text & ".d"), System.Text.Encoding.GetEncoding(1252))
             Ausgabe.SelText = obj.ReadToEnd
             obj.Close()
         Catch ex As Exception
@@ -273,7 +273,7 @@ Ende:
             Dim q As MatchCollection = Regex.Matches(p(0).Value, "\b\d{1,10}\b", RegexOptions.IgnoreCase)
             ' The pattern guarantees exactly two digit groups in the match, so q(0) and q(1)
             ' exist.
-            Ausgabe.SelText = Ausgabe.SelText.Substring(0, p(0).Index) & (CInt(q(0).Value) + CInt(q(1).Value)).ToString & Ausgabe.SelText.Substring(p(0).Index + p(0).Length)
+            Ausgabe.SelText = Ausgabe.SelText.Substring(0, p(0).Index) & (CLng(q(0).Value) + CLng(q(1).Value)).ToString & Ausgabe.SelText.Substring(p(0).Index + p(0).Length)
             p = Regex.Matches(Ausgabe.SelText, "\b\d{1,10}\s*\+\s*\d{1,10}\b", RegexOptions.IgnoreCase)
         End While
     End Sub
@@ -336,7 +336,12 @@ Ende:
         path += "ADOUSADS.exe"
         ' Passes the FilterFile path up to and including the last "\Scripts" (8 characters),
         ' quoted so that spaces survive. For example, D:\Mod\Scripts\Content\Gothic.src gives
-        ' "D:\Mod\Scripts".
+        ' "D:\Mod\Scripts". Without a Scripts folder in it there is nothing to pass.
+        If My.Settings.FilterFile.Replace("/", "\").LastIndexOf("\Scripts") < 0 Then
+            Debug.pushMsg("Kein Scripts-Ordner in:" & vbLf & My.Settings.FilterFile, Debug.MsgType.Fault)
+            Debug.Show()
+            Exit Sub
+        End If
         Dim arg As String = """" + My.Settings.FilterFile.Substring(0, My.Settings.FilterFile.Replace("/", "\").LastIndexOf("\Scripts") + 8) + """"
         Try
             Process.Start(path, arg)

@@ -257,8 +257,9 @@ Public Class gteFileList
             _gteFile = push(_file)
         End If
         ' Switching first stores the outgoing file's text before OpenFile overwrites the control.
+        ' A file already open with unsaved edits keeps them and is not read again.
         changeAktFile(_gteFile)
-        _cmax.OpenFile(_gteFile.file)
+        If _gteFile.Saved <> gteFile.SaveState.changed Then _cmax.OpenFile(_gteFile.file)
     End Sub
 
     'Eine neue Datei anlegen
@@ -340,10 +341,14 @@ Public Class gteFileList
     Public Sub closeAll()
         Debug.pushMsg("gteFileList close all", Debug.MsgType.Info)
         ' Drops all files and their unstored text without saving. The editor takes the focus
-        ' first, as in close.
+        ' first, as in close. The removed tab pages are disposed, as in close.
         _cmax.Select()
+        Dim pages As New ArrayList(TabControl.TabPages)
         _List.Clear()
         TabControl.TabPages.Clear()
+        For Each page As TabPage In pages
+            page.Dispose()
+        Next
         _cmax.Text = ""
         _cmax.Enabled = False
     End Sub

@@ -121,7 +121,10 @@ Public Class QuestPlaner_edit
     End Sub
 
     Private Sub QuestPlaner_edit_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim itm As System.Windows.Forms.ListViewItem
+        ' Dia_Npc holds the NPC names as text.
+        Dim itm As Object
+        ' The reduced layout of a relation has no ComboBox1.
+        If Me.ComboBox1 Is Nothing Then Return
         For Each itm In GTE3.Dia_Npc.Items
             Me.ComboBox1.Items.Add(itm)
         Next

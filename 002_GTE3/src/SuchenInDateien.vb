@@ -64,6 +64,8 @@ Public Class SuchenInDateien
         For i As Object = 0 To 50
             If Not Timer.Enabled Then Exit For
             If _List.Count = 0 Then
+                ' The search is done: the timer stops until the next search starts it.
+                Timer.Enabled = False
                 SuchenInDateienErgebnisse.Show()
                 Me.DialogResult = Windows.Forms.DialogResult.OK
                 Me.Close()
@@ -77,7 +79,8 @@ Public Class SuchenInDateien
     End Sub
 
     Private Sub SearchInFile(ByVal file As String)
-        Dim Reader As New IO.StreamReader(file)
+        ' Scripts are Windows-1252 text, as the editor reads and saves them.
+        Dim Reader As New IO.StreamReader(file, System.Text.Encoding.GetEncoding(1252))
         ' Starts at -1 so the first line read gets number 0.
         Dim i As Object = -1
         Dim [String] As String
@@ -144,7 +147,7 @@ Public Class SuchenInDateien
         End While
         Reader.Close()
         If CheckBox1.Checked And Geaendert Then
-            Dim writer As New IO.StreamWriter(file)
+            Dim writer As New IO.StreamWriter(file, False, System.Text.Encoding.GetEncoding(1252))
             writer.Write(File_neu)
             writer.Close()
         End If

@@ -18,13 +18,14 @@ Module Syntax
             End If
         End Get
         Set(ByVal value As Language)
-            ' The first assignment creates the language object. Later assignments reuse it and
-            ' unregister it first, so the Register call at the end of this setter runs on a
-            ' language that is not already registered.
+            ' The first assignment creates the language object. Later assignments reuse it,
+            ' unregister it first and empty its token sets, so the Register call at the end of
+            ' this setter runs on a language that is not already registered, with each set once.
             If Lang_Deadalus Is Nothing Then
                 Lang_Deadalus = New LanguageClass
             Else
                 Lang_Deadalus.Unregister()
+                Lang_Deadalus.TokenSets.Clear()
             End If
             ' ts is reused for the line-comment and string sets. A fresh TokenSetClass is assigned
             ' before each use, so each Add receives its own object.
@@ -677,7 +678,7 @@ Module Syntax
             If Lang_Mds Is Nothing Then
 
                 Lang_Mds = New LanguageClass
-                Lang_Mds.Name = "IniFileSyntax"
+                Lang_Mds.Name = "MdsFileSyntax"
 
                 ' keywords
 

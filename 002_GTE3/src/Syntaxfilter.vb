@@ -94,7 +94,8 @@ Public Class Syntaxfilter
 
 
     Sub write_OU_CSL_write()
-        Dim sw As New StreamWriter(ou_file, False, System.Text.Encoding.ASCII)
+        ' Windows-1252, like the scripts the texts come from.
+        Dim sw As New StreamWriter(ou_file, False, System.Text.Encoding.GetEncoding(1252))
         ' The header is written after all items, so the objects and NumOfItems counts are already
         ' final. Each output uses three object numbers starting at 1, so two outputs give objects
         ' 7.
@@ -168,7 +169,8 @@ Public Class Syntaxfilter
     End Sub
 
     Private Sub FilterD(ByVal file As String)
-        Dim sr As New StreamReader(file, System.Text.Encoding.ASCII)
+        ' Scripts are Windows-1252 text, as the editor reads and saves them.
+        Dim sr As New StreamReader(file, System.Text.Encoding.GetEncoding(1252))
         Dim datetext As String = sr.ReadToEnd()
         sr.Close()
         FilterText(datetext)

@@ -48,12 +48,18 @@ Public Class TextureViewer
         Dim tmpNode As TreeNode, Path2 As String
         Dim str As String
 
-        For Each str In Directory.GetDirectories(path)
-            Path2 = str.Substring(str.LastIndexOfAny("\/".ToCharArray) + 1)
-            tmpNode = parent.Nodes.Add(str, Path2, 0, 0)
-            tmpNode.ToolTipText = str
-            pushPathNodes(tmpNode, str)
-        Next
+        Try
+            For Each str In Directory.GetDirectories(path)
+                Path2 = str.Substring(str.LastIndexOfAny("\/".ToCharArray) + 1)
+                tmpNode = parent.Nodes.Add(str, Path2, 0, 0)
+                tmpNode.ToolTipText = str
+                pushPathNodes(tmpNode, str)
+            Next
+        Catch ex As UnauthorizedAccessException
+            ' A folder the user may not read, or one gone while it is read, stays in the tree
+            ' without its subfolders.
+        Catch ex As IOException
+        End Try
     End Sub
 
     Private Sub TextureViewer_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -71,7 +77,8 @@ Public Class TextureViewer
             While Datei <> ""
                 Item = Ausgabe.Items.Add(Datei, Me.IMG.Images.Count)
                 Item.ToolTipText = CStr(e.Node.ToolTipText & "\" & Datei)
-                Me.IMG.Images.Add(ConvertTga2Bmp(CStr(e.Node.ToolTipText & "\" & Datei)))
+                ' A picture the converter can't read keeps its place in the list with an empty image.
+                Me.IMG.Images.Add(If(ConvertTga2Bmp(CStr(e.Node.ToolTipText & "\" & Datei)), New Bitmap(1, 1)))
                 Datei = Dir()
             End While
         End If
@@ -161,7 +168,7 @@ Public Class TextureViewer
                 Select Case Header.ColorMapBits
                     Case 8
                         ReDim ColorMap(Header.ColorMapLength * 1 - 1)
-                    Case 16
+                    Case 15, 16
                         ReDim ColorMap(Header.ColorMapLength * 2 - 1)
                     Case 24
                         ReDim ColorMap(Header.ColorMapLength * 3 - 1)

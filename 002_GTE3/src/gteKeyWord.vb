@@ -33,7 +33,7 @@ Public Class gteKeyWord
 
                 Case KeywordType.typeConst
                     fullname = fullname.Substring(6).Trim
-                    Dim del() As Char = {" "c, vbTab, vbLf, vbCr, "="c, "["c}
+                    Dim del() As Char = {" "c, vbTab, vbLf, vbCr, "="c, "["c, ";"c}
                     ' The first token becomes the class and the next becomes the name. For
                     ' example, "int count[4]" gives class "int" and name "count".
                     _class = fullname.Substring(0, fullname.IndexOfAny(del))
@@ -102,9 +102,8 @@ Public Class gteKeyWord
     End Property
     Public Function CompareTo(ByVal obj As Object) As Integer Implements System.IComparable.CompareTo
         Dim item As gteKeyWord = obj
-        ' This uses _name directly, so it is set only after name has been read on this
-        ' instance.
-        Return String.Compare(_name, item.name)
+        ' Both names go through the name property, which parses them on first read.
+        Return String.Compare(name, item.name)
     End Function
     Private Class gteKeyWordCompareHelper
         Implements System.Collections.IComparer

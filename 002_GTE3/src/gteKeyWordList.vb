@@ -506,10 +506,12 @@ Friend Class gteKeyWordList
         ' Three positions are tried because of the offset above: the first match is usually at
         ' index - 1 after a miss, and at index after a hit. The empty middle branch keeps index
         ' when the entry at index itself matches. All tests are case-insensitive on both sides.
-        If index > 0 AndAlso Syntax.KeyList._List(index - 1).name.toupper.startswith(WordStart.ToUpper()) Then
+        ' Positions outside the list are skipped: On Error Resume Next would go on inside the
+        ' branch whose test failed.
+        If index > 0 AndAlso index - 1 < _List.Count AndAlso Syntax.KeyList._List(index - 1).name.toupper.startswith(WordStart.ToUpper()) Then
             index = index - 1
-        ElseIf Syntax.KeyList._List(index).name.toupper.startswith(WordStart.ToUpper()) Then
-        ElseIf Syntax.KeyList._List(index + 1).name.toupper.startswith(WordStart.ToUpper()) Then
+        ElseIf index < _List.Count AndAlso Syntax.KeyList._List(index).name.toupper.startswith(WordStart.ToUpper()) Then
+        ElseIf index + 1 < _List.Count AndAlso Syntax.KeyList._List(index + 1).name.toupper.startswith(WordStart.ToUpper()) Then
             index = index + 1
         Else
             combobox.Items.Clear()

@@ -42,6 +42,10 @@ Public Class DateiTests
                Editor.Ausgabe.SelText = "var int b;"
                Assert.Equal("B.d*", Editor.TabControl1.SelectedTab.Text)
                Assert.Equal(SaveState.changed, Akt.Saved)
+               ' Noch einmal geöffnet behält B seine Änderung
+               OnDialog(Sub(d) ChooseFile(d, b))
+               Click(Editor.ÖffnenToolStripMenuItem)
+               Assert.Equal("// B" & vbLf & "var int b;", Editor.Ausgabe.Text)
 
                Dim tabA As TabPage = Editor.TabControl1.TabPages.Cast(Of TabPage).First(Function(t) t.Text = "A.d")
                Editor.TabControl1.SelectedTab = tabA
@@ -90,6 +94,18 @@ Public Class DateiTests
         Dim a As String = TempFile("A.d", "// A" & vbLf)
         Dim b As String = TempFile("B.d", "// B" & vbLf)
         Ui(Sub()
+               ' Beenden: Ja für eine neue Datei, Speichern unter abgebrochen, hält das Fenster offen
+               Editor.FileList.closeAll()
+               Editor.FileList.open()
+               Editor.Ausgabe.SelText = "n"
+               OnDialog(Sub(d)
+                            Press(d, "Yes")
+                            OnDialog(Sub(d2) Press(d2, "Cancel"))
+                        End Sub)
+               Click(Editor.BeendenToolStripMenuItem)
+               Assert.True(Editor.Visible)
+               Assert.Equal("neu*", Editor.TabControl1.SelectedTab.Text)
+
                Editor.FileList.closeAll()
                Editor.FileList.open(a)
                Editor.Ausgabe.SelText = "a"

@@ -45,12 +45,12 @@ Public Class DateileisteTests
            End Sub)
     End Sub
 
-    'Gleichnamige .src in einem anderen Ordner: der Baum zeigt deren Dateien; eine fehlende Datei öffnet leer
+    'Gleichnamige .src in einem anderen Ordner: der Baum zeigt deren Dateien; eine Zeile ohne Treffer gibt keinen Knoten
     <Fact>
     Public Sub SrcOfTheSameNameInAnotherFolderRebuildsTheTree()
         If Remote() Then Return
         Dim first As String = MakeScripts("Gothic.src")
-        Dim second As String = TempFile("Gothic.src", "Fehlt.d" & vbCrLf)
+        Dim second As String = TempFile("Gothic.src", "Fehlt.d" & vbCrLf & "*.tga" & vbCrLf)
         IO.File.WriteAllText(IO.Path.Combine(IO.Path.GetDirectoryName(second), "Fehlt.d"), "")
         Ui(Sub()
                Dim mark As Integer = LogMark()

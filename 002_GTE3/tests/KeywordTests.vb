@@ -5,6 +5,7 @@ Public Class KeywordTests
     <Theory>
     <InlineData(KeywordType.typeClass, "class C_NPC {", "C_NPC", Nothing)>
     <InlineData(KeywordType.typeConst, "const string TOPIC_Bauer = ""Bauer"";", "TOPIC_Bauer", "string")>
+    <InlineData(KeywordType.typeConst, "const int Anzahl;", "Anzahl", "int")>
     <InlineData(KeywordType.typeFunc, "func void AI_Wait(var c_npc n0, var float n1) {", "AI_Wait", "void")>
     <InlineData(KeywordType.typeInstance, "instance Bau_01 (Npc_Default) {", "Bau_01", "Npc_Default")>
     <InlineData(KeywordType.typeOutput, "AI_Output(self, other, ""DIA_Bau_01""); //Hallo" & vbLf, "DIA_Bau_01", "Hallo" & vbLf)>
@@ -20,6 +21,13 @@ Public Class KeywordTests
     <Fact>
     Public Sub NameWithSeparatorsIsEmpty()
         Assert.Equal("", New gteKeyWord(KeywordType.typeOutput, "AI_Output(self, other, ""DIA Bau""); //x" & vbLf).name)
+    End Sub
+
+    <Fact>
+    Public Sub KeywordsSortByNameUnread()
+        Dim list As New ArrayList From {New gteKeyWord(KeywordType.typeFunc, "func void zz_Test() {"), New gteKeyWord(KeywordType.typeFunc, "func void aa_Test() {")}
+        list.Sort()
+        Assert.Equal("aa_Test", list(0).name)
     End Sub
 
     <Fact>

@@ -6,7 +6,10 @@ Public Class SuchenTests
         Dim file As String = TempFile("DIA_Bau.d", "// Bauer" & vbLf & "func void DIA_Bau_Info()" & vbLf & "{" & vbLf & "};" & vbLf)
         Dim folder As String = Path.GetDirectoryName(file)
         Directory.CreateDirectory(Path.Combine(folder, "Story"))
-        IO.File.WriteAllText(Path.Combine(folder, "Story", "B_Bau.d"), "var int Bau_Zähler;" & vbLf)
+        ' Scripts sind Windows-1252
+        Dim ansi As Text.Encoding = Text.Encoding.GetEncoding(1252)
+        Dim bBau As String = Path.Combine(folder, "Story", "B_Bau.d")
+        IO.File.WriteAllText(bBau, "var int Bau_Zähler;" & vbLf, ansi)
         Ui(Sub()
                Dim mark As Integer = LogMark()
                Settings.SuchenInDateien_Path = folder
@@ -27,7 +30,23 @@ Public Class SuchenTests
                Assert.Equal("DIA_Bau.d", Editor.TabControl1.SelectedTab.Text)
                Assert.Equal("func void DIA_Bau_Info()", Editor.Ausgabe.SelectedText)
                Global.GTE3.My.MyProject.Forms.SuchenInDateienErgebnisse.Close()
+               ' Die fertige Suche zeigt das geschlossene Ergebnisfenster nicht wieder
+               Settle()
+               Assert.DoesNotContain(Application.OpenForms.Cast(Of Form), Function(f) TypeOf f Is Global.GTE3.SuchenInDateienErgebnisse)
+
+               ' Ersetzen behält die Umlaute der Datei
+               OnDialog(Sub(f)
+                            Dim dlg As Global.GTE3.SuchenInDateien = f
+                            dlg.SuchWort.Text = "\bint\b"
+                            dlg.CheckBox1.Checked = True
+                            dlg.TextBox2.Text = "float"
+                            dlg.Button2.PerformClick()
+                        End Sub)
+               Click(Editor.SuchenInDateienToolStripMenuItem)
+               Global.GTE3.My.MyProject.Forms.SuchenInDateien.CheckBox1.Checked = False
+               Global.GTE3.My.MyProject.Forms.SuchenInDateienErgebnisse.Close()
                NoFault(mark)
            End Sub)
+        Assert.Equal(ansi.GetBytes("var float Bau_Zähler;" & vbLf), IO.File.ReadAllBytes(bBau))
     End Sub
 End Class

@@ -12,7 +12,7 @@ Public Class ToolsTests
         Directory.CreateDirectory(IO.Path.Combine(content, "AI"))
         IO.File.WriteAllText(IO.Path.Combine(content, "AI", "Fight.src"), "*.d" & vbCrLf)
         IO.File.WriteAllText(IO.Path.Combine(content, "AI", "B_Fight.d"), "FUNC VOID B_Fight ()" & vbLf & "{" & vbLf &
-            vbTab & "AI_Output(self, other, ""B_Fight_15_00""); //Zieh!" & vbLf & "};" & vbLf)
+            vbTab & "AI_Output(self, other, ""B_Fight_15_00""); //Zieh, Bär!" & vbLf & "};" & vbLf, Text.Encoding.GetEncoding(1252))
         Directory.CreateDirectory(IO.Path.Combine(content, "Story"))
         Directory.CreateDirectory(IO.Path.Combine(content, "Cutscene"))
         IO.File.WriteAllText(IO.Path.Combine(content, "Story", "DIA_Bau.d"), Dialog)
@@ -37,9 +37,9 @@ Public Class ToolsTests
                Assert.Contains("FUNC VOID B_Fight () {", Editor.KeyWordListe.Items.Cast(Of String))
                NoFault(mark)
            End Sub)
-        Dim csl As String = IO.File.ReadAllText(IO.Path.Combine(IO.Path.GetDirectoryName(src), "Cutscene", "OU.CSL"))
+        Dim csl As String = IO.File.ReadAllText(IO.Path.Combine(IO.Path.GetDirectoryName(src), "Cutscene", "OU.CSL"), Text.Encoding.GetEncoding(1252))
         Assert.Contains("NumOfItems=int:3" & vbLf, csl)
-        Assert.Contains("text=string:Zieh!", csl)
+        Assert.Contains("text=string:Zieh, Bär!" & vbLf, csl)
         Assert.Contains("blockName=string:DIA_Bau_Hallo_15_00" & vbLf, csl)
         Assert.Contains("text=string:Was willst du?", csl)
     End Sub
@@ -83,6 +83,11 @@ Public Class ToolsTests
         Try
             Ui(Sub()
                    Dim mark As Integer = LogMark()
+                   ' Ohne Scripts-Ordner in der Filterdatei: nur eine Meldung im Debugfenster
+                   Settings.FilterFile = ""
+                   Click(Editor.ExternToolStripMenuItem)
+                   Assert.Contains("Kein Scripts-Ordner", Editor.DebugText.Substring(mark))
+                   mark = LogMark()
                    Settings.FilterFile = src
                    Click(Editor.ExternToolStripMenuItem)
                    NoFault(mark)
@@ -101,6 +106,9 @@ Public Class ToolsTests
         Dim tga As String = TempFile("bild.tga", "")
         IO.File.WriteAllBytes(tga, New Byte() {0, 0, 2, 0, 0, 0, 0, 0, 0, 0, 0, 0, 2, 0, 1, 0, 24, 32, 255, 0, 0, 0, 0, 255})
         Dim bmp As String = IO.Path.ChangeExtension(tga, ".bmp")
+        ' 2x1 Pixel, 8 Bit mit Palette aus zwei 15-Bit-Einträgen
+        Dim pal15 As String = TempFile("pal15.tga", "")
+        IO.File.WriteAllBytes(pal15, New Byte() {0, 1, 1, 0, 0, 2, 0, 15, 0, 0, 0, 0, 2, 0, 1, 0, 8, 32, &H1F, 0, &HE0, 3, 0, 1})
         Ui(Sub()
                Dim mark As Integer = LogMark()
                Click(Editor.TGANachBMPToolStripMenuItem)
@@ -112,6 +120,9 @@ Public Class ToolsTests
                Assert.Equal(Drawing.Color.FromArgb(255, 255, 0, 0).ToArgb, shown.GetPixel(1, 0).ToArgb)
                OnDialog(Sub(d) ChooseFile(d, bmp))
                form1.Button2.PerformClick()
+               OnDialog(Sub(d) ChooseFile(d, pal15))
+               form1.Button1.PerformClick()
+               Assert.Equal(New Drawing.Size(2, 1), form1.PictureBox1.Image.Size)
                form1.Close()
            End Sub)
         Using saved As New Drawing.Bitmap(bmp)

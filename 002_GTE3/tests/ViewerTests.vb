@@ -46,6 +46,9 @@ Public Class ViewerTests
                ' 32 Bit unkomprimiert, 1x2, von unten
                Assert.Equal("FF00FF00/FFFF0000",
                             decode(Tga(Path.Combine(dir, "raw32.tga"), 2, 32, 1, 2, 0, {0, 0, 255, 255, 0, 255, 0, 255})))
+               ' 8 Bit mit Palette aus zwei 15-Bit-Einträgen, 2x1
+               IO.File.WriteAllBytes(Path.Combine(dir, "pal15.tga"), {0, 1, 1, 0, 0, 2, 0, 15, 0, 0, 0, 0, 2, 0, 1, 0, 8, 32, &H1F, 0, &HE0, 3, 0, 1})
+               Assert.Equal(2, decode(Path.Combine(dir, "pal15.tga")).Split(","c).Length)
                viewer.Dispose()
            End Sub)
     End Sub
@@ -58,6 +61,8 @@ Public Class ViewerTests
         Directory.CreateDirectory(Path.Combine(root, "Boden"))
         Tga(Path.Combine(root, "Boden", "Gras.tga"), 10, 24, 3, 2, 0, {&H82, 0, 0, 255, &H2, 255, 0, 0, 0, 255, 0, 255, 0, 0})
         Tga(Path.Combine(root, "Boden", "Stein.tga"), 2, 32, 1, 2, 0, {0, 0, 255, 255, 0, 255, 0, 255})
+        ' 15 Bit kann der Viewer nicht lesen: das Bild bleibt in der Liste
+        Tga(Path.Combine(root, "Boden", "Alt.tga"), 2, 15, 4, 1, 32, {0, 0, 0, 0, 0, 0, 0, 0})
         Dim opened As String = FakeXdgOpen()
         Ui(Sub()
                Settings.TexturePath = root
@@ -68,8 +73,8 @@ Public Class ViewerTests
                Assert.Equal("Boden", top.Nodes(0).Text)
 
                viewer.List.SelectedNode = top.Nodes(0)
-               Assert.Equal({"Gras.tga", "Stein.tga"}, viewer.Ausgabe.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).OrderBy(Function(n) n))
-               Assert.Equal(2, viewer.IMG.Images.Count)
+               Assert.Equal({"Alt.tga", "Gras.tga", "Stein.tga"}, viewer.Ausgabe.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).OrderBy(Function(n) n))
+               Assert.Equal(3, viewer.IMG.Images.Count)
                viewer.List.SelectedNode = top
                Assert.Equal({"Wand.tga"}, viewer.Ausgabe.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
 

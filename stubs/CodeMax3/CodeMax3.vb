@@ -77,7 +77,7 @@ Namespace Global.CodeMax3
     Public Class LanguageClass
         Implements Language
 
-        'Registrierte Sprachen
+        'Registrierte Sprachen, je Name eine
         Public Shared ReadOnly Registered As New List(Of Language)
         Private _sets As New List(Of TokenSet)
 
@@ -88,7 +88,7 @@ Namespace Global.CodeMax3
             End Get
         End Property
         Public Sub Register() Implements Language.Register
-            If Registered.Contains(Me) Then Throw New InvalidOperationException("Sprache bereits registriert: " & Name)
+            If Registered.Exists(Function(l) l.Name = Name) Then Throw New InvalidOperationException("Sprache bereits registriert: " & Name)
             Registered.Add(Me)
         End Sub
         Public Sub Unregister() Implements Language.Unregister

@@ -337,12 +337,13 @@ Ende:
         ' Passes the FilterFile path up to and including the last "\Scripts" (8 characters),
         ' quoted so that spaces survive. For example, D:\Mod\Scripts\Content\Gothic.src gives
         ' "D:\Mod\Scripts". Without a Scripts folder in it there is nothing to pass.
-        If My.Settings.FilterFile.Replace("/", "\").LastIndexOf("\Scripts") < 0 Then
+        Dim scripts As Integer = My.Settings.FilterFile.Replace("/", "\").LastIndexOf("\Scripts")
+        If scripts < 0 Then
             Debug.pushMsg("Kein Scripts-Ordner in:" & vbLf & My.Settings.FilterFile, Debug.MsgType.Fault)
             Debug.Show()
             Exit Sub
         End If
-        Dim arg As String = """" + My.Settings.FilterFile.Substring(0, My.Settings.FilterFile.Replace("/", "\").LastIndexOf("\Scripts") + 8) + """"
+        Dim arg As String = """" + My.Settings.FilterFile.Substring(0, scripts + 8) + """"
         Try
             Process.Start(path, arg)
         Catch ex As Exception

@@ -1,4 +1,0 @@
-Partial Public Class GTE3
-    Inherits System.Windows.Forms.Form
-
-End Class

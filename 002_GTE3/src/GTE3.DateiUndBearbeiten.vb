@@ -379,7 +379,7 @@ Partial Public Class GTE3
     End Sub
 
 
-    Private Sub TabControl1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
+    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
         FileList.changeAktFile()
     End Sub
 
@@ -397,7 +397,7 @@ Partial Public Class GTE3
         End If
     End Sub
 
-    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuEnabled.Tick
+    Private Sub MenuEnabled_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuEnabled.Tick
         ' A failing assignment must not stop the remaining items from being updated on this tick.
         On Error Resume Next
         ' The save item stands for the whole group, so the group is only rewritten when the
@@ -437,7 +437,7 @@ Partial Public Class GTE3
 
 
     Private Sub AusgabefensterToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AusgabefensterToolStripMenuItem.Click
-        Ausgabe.ExecuteCmd(CType(224, CodeMax3.cmCommand))
+        Ausgabe.ExecuteCmd(CodeMax3.cmCommand.cmCmdProperties)
     End Sub
 
     Private Sub Ausgabe_PropsChange(ByVal sender As Object, ByVal e As System.EventArgs) Handles Ausgabe.PropsChange
@@ -527,7 +527,7 @@ Partial Public Class GTE3
         Ausgabe.SelStart += Ausgabe.SelLength
     End Sub
 
-    Private Sub AnsichtToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AnsichtToolStripMenuItem.MouseEnter
+    Private Sub AnsichtToolStripMenuItem_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AnsichtToolStripMenuItem.MouseEnter
         ' Refreshed each time the mouse enters the menu, so the check marks show which tool strips
         ' are in the container right now.
         DateileisteToolStripMenuItem.Checked = ToolStripContainer1.Contains(ToolStrip1)

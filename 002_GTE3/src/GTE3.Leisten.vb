@@ -280,8 +280,8 @@ Partial Public Class GTE3
 	End Sub
 
 	Private Sub FindText_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles FindText.KeyPress
-		' Enter (13) in the search box runs find-next.
-		If e.KeyChar = ChrW(13) Then
+		' Enter in the search box runs find-next.
+		If e.KeyChar = ControlChars.Cr Then
 			ToolStripButton4_Click(sender, e)
 		End If
 	End Sub
@@ -294,7 +294,7 @@ Partial Public Class GTE3
 		Ausgabe.ExecuteCmd(CodeMax3.cmCommand.cmCmdFindNext)
 	End Sub
 
-	Private Sub ToolStripButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VorigesSuchenToolStripButton3.Click, VorherigesVorkommenSuchenToolStripMenuItem.Click
+	Private Sub VorigesSuchenToolStripButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VorigesSuchenToolStripButton3.Click, VorherigesVorkommenSuchenToolStripMenuItem.Click
 		Ausgabe.FindText = FindText.Text
 		Ausgabe.Select()
 		Ausgabe.ExecuteCmd(CodeMax3.cmCommand.cmCmdFindPrev)
@@ -369,7 +369,6 @@ Partial Public Class GTE3
 			FileView.Nodes.Clear()
 			With Me.FileView
 				.Nodes.Clear()
-				Dim path As String = My.Settings.FilterFile.Substring(0, My.Settings.FilterFile.LastIndexOfAny("\/".ToCharArray))
 
 				Using stream As New System.IO.StreamReader(My.Settings.FilterFile)
 				Dim line As String = ""
@@ -415,7 +414,6 @@ Partial Public Class GTE3
 					FileView.Nodes.Add(node)
 				End If
 			Else
-				Dim tnt As TreeNode = Nothing
 				For Each tn As TreeNode In parent.Nodes
 					If tn.Text.ToUpper = spath.Substring(0, spath.Length - 1).ToUpper Then
 						node = tn
@@ -436,7 +434,6 @@ Partial Public Class GTE3
 			Do Until file = ""
 				If Not parent Is Nothing Then
 					Dim ctn As TreeNode = Nothing
-					Dim tnt As TreeNode = Nothing
 					For Each tn As TreeNode In parent.Nodes
 						If tn.Text.ToUpper = file.ToUpper Then
 							ctn = tn
@@ -448,7 +445,6 @@ Partial Public Class GTE3
 					End If
 				Else
 					Dim ctn As TreeNode = Nothing
-					Dim tnt As TreeNode = Nothing
 					For Each tn As TreeNode In FileView.Nodes
 						If tn.Text.ToUpper = file.ToUpper Then
 							ctn = tn
@@ -509,16 +505,16 @@ Partial Public Class GTE3
 	End Sub
 
 	''' <summary>
-	''' Key codes follow the Windows virtual keys: 8 is Backspace and 123 is F12. Backspace makes
+	''' Key codes follow the Windows virtual keys, as in Keys. Backspace makes
 	''' the next KeyPress return early, so the following KeyUp refreshes the suggestions. F12
 	''' inserts the current suggestion and suppresses the next KeyUp refresh, so the list isn't
 	''' rebuilt over the inserted word.
 	''' </summary>
 	Private Sub Ausgabe_KeyDownEvent(ByVal sender As Object, ByVal e As AxCodeMax3.ICodeMaxEvents_KeyDownEvent) Handles Ausgabe.KeyDownEvent
-		If e.keyCode = 8 Then
+		If e.keyCode = Keys.Back Then
 			AusgabeWEprovozieren = True
 		End If
-		If e.keyCode = 123 Then
+		If e.keyCode = Keys.F12 Then
 			AusgabeWEprovozieren = True
 			AusgabeWEunterdrücken = True
 			WE_Click(sender, New System.EventArgs)
@@ -600,7 +596,7 @@ Partial Public Class GTE3
 		Ausgabe.SelText = getOutput_npc() & vbLf
 	End Sub
 
-	Private Sub ToolStripButton3_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton3.Click
+	Private Sub ToolStripButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton3.Click
 		Ausgabe.SelText = getOutput_hero() & vbLf
 	End Sub
 
@@ -614,10 +610,10 @@ Partial Public Class GTE3
 		' Builds one hero line from the NPC name, the dialogue name and the counter. For example,
 		' Dia_Npc "Old Man", Dia_name "Hello" and OUCount "3" give AI_Output(other, self,
 		' "DIA_Old_Man_Hello_hero_3"); // and OUCount then reads "4".
-		Dim HeroOutput2 As Object = "AI_Output(other, self, ""DIA_" & npc & "_" & hero & "_hero_" & OUCount.Text & """); //"
+		Dim HeroOutput As String = "AI_Output(other, self, ""DIA_" & npc & "_" & hero & "_hero_" & OUCount.Text & """); //"
 		' OUCount.Text must hold an integer. If it doesn't, CInt throws here, so nothing is
 		' returned and the counter stays as it was.
 		OUCount.Text = CStr(CInt(OUCount.Text) + 1)
-		Return HeroOutput2
+		Return HeroOutput
 	End Function
 End Class

@@ -69,49 +69,49 @@ Partial Public Class GTE3
     Private Sub loadSdText()
         Me.SuspendLayout()
         'SD-Textbausteine laden
-        Dim Dummy As String = Dir(My.Application.Info.DirectoryPath & "\SdTexte\*.d")
+        Dim sdFile As String = Dir(My.Application.Info.DirectoryPath & "\SdTexte\*.d")
         ' Every exit jumps to Ende, so ResumeLayout always matches SuspendLayout.
-        If Dummy Is Nothing Then GoTo Ende
-        If Dummy = "" Then GoTo Ende
+        If sdFile Is Nothing Then GoTo Ende
+        If sdFile = "" Then GoTo Ende
         ' Storing the item in a WithEvents field is what wires it to sdText_Click. Length - 2
         ' strips ".d".
-        sdText0 = Me.ToolStrip2.Items.Add(Dummy.Substring(0, Dummy.Length - 2))
-        Dummy = Dir()
-        If Dummy Is Nothing Then GoTo Ende
-        If Dummy = "" Then GoTo Ende
-        sdText1 = Me.ToolStrip2.Items.Add(Dummy.Substring(0, Dummy.Length - 2))
-        Dummy = Dir()
-        If Dummy Is Nothing Then GoTo Ende
-        If Dummy = "" Then GoTo Ende
-        sdText2 = Me.ToolStrip2.Items.Add(Dummy.Substring(0, Dummy.Length - 2))
-        Dummy = Dir()
-        If Dummy Is Nothing Then GoTo Ende
-        If Dummy = "" Then GoTo Ende
-        sdText3 = Me.ToolStrip2.Items.Add(Dummy.Substring(0, Dummy.Length - 2))
-        Dummy = Dir()
-        If Dummy Is Nothing Then GoTo Ende
-        If Dummy = "" Then GoTo Ende
-        sdText4 = Me.ToolStrip2.Items.Add(Dummy.Substring(0, Dummy.Length - 2))
-        Dummy = Dir()
-        If Dummy Is Nothing Then GoTo Ende
-        If Dummy = "" Then GoTo Ende
-        sdText5 = Me.ToolStrip2.Items.Add(Dummy.Substring(0, Dummy.Length - 2))
-        Dummy = Dir()
-        If Dummy Is Nothing Then GoTo Ende
-        If Dummy = "" Then GoTo Ende
-        sdText6 = Me.ToolStrip2.Items.Add(Dummy.Substring(0, Dummy.Length - 2))
-        Dummy = Dir()
-        If Dummy Is Nothing Then GoTo Ende
-        If Dummy = "" Then GoTo Ende
-        sdText7 = Me.ToolStrip2.Items.Add(Dummy.Substring(0, Dummy.Length - 2))
-        Dummy = Dir()
-        If Dummy Is Nothing Then GoTo Ende
-        If Dummy = "" Then GoTo Ende
-        sdText8 = Me.ToolStrip2.Items.Add(Dummy.Substring(0, Dummy.Length - 2))
-        Dummy = Dir()
-        If Dummy Is Nothing Then GoTo Ende
-        If Dummy = "" Then GoTo Ende
-        sdText9 = Me.ToolStrip2.Items.Add(Dummy.Substring(0, Dummy.Length - 2))
+        sdText0 = Me.ToolStrip2.Items.Add(sdFile.Substring(0, sdFile.Length - 2))
+        sdFile = Dir()
+        If sdFile Is Nothing Then GoTo Ende
+        If sdFile = "" Then GoTo Ende
+        sdText1 = Me.ToolStrip2.Items.Add(sdFile.Substring(0, sdFile.Length - 2))
+        sdFile = Dir()
+        If sdFile Is Nothing Then GoTo Ende
+        If sdFile = "" Then GoTo Ende
+        sdText2 = Me.ToolStrip2.Items.Add(sdFile.Substring(0, sdFile.Length - 2))
+        sdFile = Dir()
+        If sdFile Is Nothing Then GoTo Ende
+        If sdFile = "" Then GoTo Ende
+        sdText3 = Me.ToolStrip2.Items.Add(sdFile.Substring(0, sdFile.Length - 2))
+        sdFile = Dir()
+        If sdFile Is Nothing Then GoTo Ende
+        If sdFile = "" Then GoTo Ende
+        sdText4 = Me.ToolStrip2.Items.Add(sdFile.Substring(0, sdFile.Length - 2))
+        sdFile = Dir()
+        If sdFile Is Nothing Then GoTo Ende
+        If sdFile = "" Then GoTo Ende
+        sdText5 = Me.ToolStrip2.Items.Add(sdFile.Substring(0, sdFile.Length - 2))
+        sdFile = Dir()
+        If sdFile Is Nothing Then GoTo Ende
+        If sdFile = "" Then GoTo Ende
+        sdText6 = Me.ToolStrip2.Items.Add(sdFile.Substring(0, sdFile.Length - 2))
+        sdFile = Dir()
+        If sdFile Is Nothing Then GoTo Ende
+        If sdFile = "" Then GoTo Ende
+        sdText7 = Me.ToolStrip2.Items.Add(sdFile.Substring(0, sdFile.Length - 2))
+        sdFile = Dir()
+        If sdFile Is Nothing Then GoTo Ende
+        If sdFile = "" Then GoTo Ende
+        sdText8 = Me.ToolStrip2.Items.Add(sdFile.Substring(0, sdFile.Length - 2))
+        sdFile = Dir()
+        If sdFile Is Nothing Then GoTo Ende
+        If sdFile = "" Then GoTo Ende
+        sdText9 = Me.ToolStrip2.Items.Add(sdFile.Substring(0, sdFile.Length - 2))
 
 Ende:
         Me.ResumeLayout()
@@ -122,9 +122,9 @@ Ende:
         ' The file path is rebuilt from the button text, so it must match the file name loaded in
         ' loadSdText.
         Try
-            Dim obj As New StreamReader(CStr(My.Application.Info.DirectoryPath & "\SdTexte\" & sender.Text & ".d"), System.Text.Encoding.GetEncoding(1252))
-            Ausgabe.SelText = obj.ReadToEnd
-            obj.Close()
+            Dim reader As New StreamReader(CStr(My.Application.Info.DirectoryPath & "\SdTexte\" & sender.Text & ".d"), System.Text.Encoding.GetEncoding(1252))
+            Ausgabe.SelText = reader.ReadToEnd
+            reader.Close()
         Catch ex As Exception
             Debug.pushMsg(ex.Message, Debug.MsgType.Fault)
             Debug.Show()
@@ -216,7 +216,7 @@ Ende:
     Private Sub SD_LOG_First_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SD_LOG_First.Click
         ' TOPIC.Text is inserted as written and must be a valid topic identifier. "Eintrag" is
         ' placeholder entry text.
-        Ausgabe.SelText = "Log_CreateTopic (" & TOPIC.Text & ", LOG_MISSION);" & vbLf & "" & Chr(9) & "Log_SetTopicStatus (" & TOPIC.Text & ", LOG_RUNNING);" & vbLf & vbTab & "B_LogEntry( " & TOPIC.Text & ", ""Eintrag"");" & vbLf
+        Ausgabe.SelText = "Log_CreateTopic (" & TOPIC.Text & ", LOG_MISSION);" & vbLf & "" & vbTab & "Log_SetTopicStatus (" & TOPIC.Text & ", LOG_RUNNING);" & vbLf & vbTab & "B_LogEntry( " & TOPIC.Text & ", ""Eintrag"");" & vbLf
     End Sub
 
     Private Sub SD_LOG_Next_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SD_LOG_Next.Click
@@ -243,12 +243,12 @@ Ende:
     Private Sub SpeechordnerFestlegenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SpeechordnerFestlegenToolStripMenuItem.Click
         Dim ordner As New FolderBrowserDialog
         ordner.Description = "Geben Sie den Ordner an, in dem sich die Speech Files befinden" & _
-         Chr(10) & "z.B. DIA_Npc_Dialog_0_15.wav"
+         vbLf & "z.B. DIA_Npc_Dialog_0_15.wav"
         ' Starts at the stored folder. The setting changes only on OK.
         ordner.SelectedPath = My.Settings.Output_Path
         If ordner.ShowDialog() = Windows.Forms.DialogResult.OK Then
             My.Settings.Output_Path = ordner.SelectedPath
-            MsgBox("Ordner festgelegt:" & Chr(10) & ordner.SelectedPath, MsgBoxStyle.Information)
+            MsgBox("Ordner festgelegt:" & vbLf & ordner.SelectedPath, MsgBoxStyle.Information)
         End If
     End Sub
 
@@ -295,30 +295,30 @@ Ende:
     ''' </summary>
     Private Sub ToolStripButton8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton8.Click
         'baut einen Waffenprototyp
-        Dim tstmp As String = GOM.Text.Replace(" ", "_")
+        Dim waffe As String = GOM.Text.Replace(" ", "_")
         Dim st As String = "//" & vbLf
-        st = st & "CONST int ItMw_" & tstmp & "_damage = 10;" & vbLf
-        st = st & "CONST int ItMw_" & tstmp & "_condition = 10;" & vbLf
-        st = st & "CONST int ItMw_" & tstmp & "_range = 100;" & vbLf
-        st = st & "CONST int ItMw_" & tstmp & "_value = 0; " & vbLf
+        st = st & "CONST int ItMw_" & waffe & "_damage = 10;" & vbLf
+        st = st & "CONST int ItMw_" & waffe & "_condition = 10;" & vbLf
+        st = st & "CONST int ItMw_" & waffe & "_range = 100;" & vbLf
+        st = st & "CONST int ItMw_" & waffe & "_value = 0; " & vbLf
         st += vbLf
         st += "/********************************************************************************/" & vbLf
-        st = st & "INSTANCE ItMw_" & tstmp & " (C_Item){mainflag 			=	ITEM_KAT_NF;	flags 				=	ITEM_2HD_AXE;		material 			=	MAT_METAL;    damagetype 			=	DAM_EDGE;	cond_atr[2]   		=	ATR_STRENGTH;" & vbLf
+        st = st & "INSTANCE ItMw_" & waffe & " (C_Item){mainflag 			=	ITEM_KAT_NF;	flags 				=	ITEM_2HD_AXE;		material 			=	MAT_METAL;    damagetype 			=	DAM_EDGE;	cond_atr[2]   		=	ATR_STRENGTH;" & vbLf
         ' The emitted comment lists the alternative flag values the user can swap in.
         st += "// ITEM_2HD_AXE  ITEM_2HD_SWD  ITEM_AXE  ITEM_SWD" & vbLf
         ' Emits name = ""; for the user to fill in.
         st += ("	name 				=	""""" & ";") & vbLf
         st += vbLf
-        st = st & "	value 				=	ItMw_" & tstmp & "_value;" & vbLf
-        st = st & "	damageTotal  		= 	ItMw_" & tstmp & "_damage;" & vbLf
-        st = st & "	range    			=  	ItMw_" & tstmp & "_range;" & vbLf
-        st = st & "	cond_value[2]  		=	ItMw_" & tstmp & "_condition;" & vbLf
+        st = st & "	value 				=	ItMw_" & waffe & "_value;" & vbLf
+        st = st & "	damageTotal  		= 	ItMw_" & waffe & "_damage;" & vbLf
+        st = st & "	range    			=  	ItMw_" & waffe & "_range;" & vbLf
+        st = st & "	cond_value[2]  		=	ItMw_" & waffe & "_condition;" & vbLf
         st += vbLf
         st += ("	visual 				=	""""" & ";") & vbLf
         st += vbLf
-        st = st & "	on_equip			=	Equip_Melee_Weapon_" & tstmp & "; on_unequip			=	Unequip_Melee_Weapon_" & tstmp & "; description			= name;	TEXT[2]				= NAME_Damage;					COUNT[2]	= damageTotal;	TEXT[3] 			= NAME_Str_needed;				COUNT[3]	= cond_value[2];	TEXT[4] 			= NAME_TwoHanded;	TEXT[5]				= NAME_Value;					COUNT[5]	= value;};" & vbLf
+        st = st & "	on_equip			=	Equip_Melee_Weapon_" & waffe & "; on_unequip			=	Unequip_Melee_Weapon_" & waffe & "; description			= name;	TEXT[2]				= NAME_Damage;					COUNT[2]	= damageTotal;	TEXT[3] 			= NAME_Str_needed;				COUNT[3]	= cond_value[2];	TEXT[4] 			= NAME_TwoHanded;	TEXT[5]				= NAME_Value;					COUNT[5]	= value;};" & vbLf
         st += "// NAME_OneHanded  NAME_TwoHanded" & vbLf
-        st = st & "FUNC void Equip_Melee_Weapon_" & tstmp & " () { equipedItem = ItMw_" & tstmp & "; Equip_Melee_Weapon(); }; FUNC void Unequip_Melee_Weapon_" & tstmp & " () { equipedItem = ItMw_" & tstmp & "; Unequip_Melee_Weapon(); };" & vbLf
+        st = st & "FUNC void Equip_Melee_Weapon_" & waffe & " () { equipedItem = ItMw_" & waffe & "; Equip_Melee_Weapon(); }; FUNC void Unequip_Melee_Weapon_" & waffe & " () { equipedItem = ItMw_" & waffe & "; Unequip_Melee_Weapon(); };" & vbLf
         Ausgabe.SelText = st
     End Sub
 

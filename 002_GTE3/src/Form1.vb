@@ -41,7 +41,7 @@ Public Class Form1
         Dim bmp As System.Drawing.Bitmap = Nothing
 
         Using fs As New FileStream(TgaFile, FileMode.Open, FileAccess.Read)
-            Dim bnrd As New BinaryReader(CType(fs, Stream))
+            Dim bnrd As New BinaryReader(fs)
             TgaHd.IdentSize = bnrd.ReadByte
             TgaHd.ColorMapType = bnrd.ReadByte
             TgaHd.ImageType = bnrd.ReadByte

@@ -6,7 +6,7 @@ Public Class gteFile
 
     Private _filepath As String
     Private _filename As String
-    Private _text As String = New String("")
+    Private _text As String = ""
     Private _save As SaveState = SaveState.noName
     Private _tabPage As TabPage
     Private _DialogIndex As Integer
@@ -25,7 +25,7 @@ Public Class gteFile
             If _filename.EndsWith(".ini", StringComparison.CurrentCultureIgnoreCase) Then
                 Language = SyntaxHighlightLanguage.IniFile
             ElseIf _filename.EndsWith(".mds", StringComparison.CurrentCultureIgnoreCase) Then
-                Language = SyntaxHighlightLanguage.MdsFlie
+                Language = SyntaxHighlightLanguage.MdsFile
             Else
                 Language = SyntaxHighlightLanguage.Daedalus
             End If
@@ -157,7 +157,7 @@ Public Class gteFile
     Public Enum SyntaxHighlightLanguage
         Daedalus = 0
         IniFile = 1
-        MdsFlie = 2
+        MdsFile = 2
     End Enum
 
 End Class
@@ -387,7 +387,7 @@ Public Class gteFileList
         If _aktFile Is Nothing Then Exit Sub
         If (_aktFile.Language = gteFile.SyntaxHighlightLanguage.IniFile) Then
             _cmax.Language = Syntax.IniFile
-        ElseIf (_aktFile.Language = gteFile.SyntaxHighlightLanguage.MdsFlie) Then
+        ElseIf (_aktFile.Language = gteFile.SyntaxHighlightLanguage.MdsFile) Then
             _cmax.Language = Syntax.MdsFile
         Else
             _cmax.Language = Syntax.Daedalus

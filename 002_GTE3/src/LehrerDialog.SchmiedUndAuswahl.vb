@@ -8,8 +8,7 @@ Partial Public Class LehrerDialog
     ''' checkbox, so every emitted choice has a function of the same name.
     ''' </summary>
     Private Function TextPart_Smith(ByVal T As String) As String
-        Dim _bool As Boolean = LearnSmith()
-        If _bool Then
+        If LearnSmith() Then
             'Wenn mindestens eins gelernt wird, dann kann er festgelegte schmieden.
             T &= "//*********************************************" & e
             T &= "//    Schmieden" & e

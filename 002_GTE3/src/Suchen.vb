@@ -18,7 +18,7 @@ Module Suchen
         Return CType(_List(_getingIndex - 1), gteFoundItem)
     End Function
 
-    Function empty() As Boolean
+    Function hasNextElement() As Boolean
         ' Returns True while unread elements remain.
         If _List.Count > _getingIndex Then
             Return True

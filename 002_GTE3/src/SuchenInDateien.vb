@@ -61,7 +61,7 @@ Public Class SuchenInDateien
 
         ' Handles up to 51 files per tick so the form keeps responding. It stops early once the
         ' timer is disabled.
-        For i As Object = 0 To 50
+        For i As Integer = 0 To 50
             If Not Timer.Enabled Then Exit For
             If _List.Count = 0 Then
                 ' The search is done: the timer stops until the next search starts it.
@@ -82,8 +82,8 @@ Public Class SuchenInDateien
         ' Scripts are Windows-1252 text, as the editor reads and saves them.
         Dim Reader As New IO.StreamReader(file, System.Text.Encoding.GetEncoding(1252))
         ' Starts at -1 so the first line read gets number 0.
-        Dim i As Object = -1
-        Dim [String] As String
+        Dim i As Integer = -1
+        Dim Zeile As String
         Dim File_neu As String = ""
         Dim Geaendert As Boolean
 
@@ -94,7 +94,7 @@ Public Class SuchenInDateien
         StatusFile.Text = File_Short
 
         While Not Reader.EndOfStream
-            [String] = Reader.ReadLine
+            Zeile = Reader.ReadLine
             i += 1
             Dim Treffer_Text As Boolean = False
             Dim Treffer_Regex As System.Text.RegularExpressions.MatchCollection
@@ -102,7 +102,7 @@ Public Class SuchenInDateien
             Try
                 ' An invalid pattern would fail on every line, so the whole search is stopped and
                 ' the controls are enabled again.
-                Treffer_Regex = System.Text.RegularExpressions.Regex.Matches([String], SuchWort.Text, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
+                Treffer_Regex = System.Text.RegularExpressions.Regex.Matches(Zeile, SuchWort.Text, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
                 Treffer_Text = Treffer_Regex.Count > 0
             Catch ex As Exception
                 Timer.Enabled = False
@@ -127,18 +127,18 @@ Public Class SuchenInDateien
                     ' index 1 unchanged.
                     For n As Integer = Treffer_Regex.Count - 1 To 0 Step -1
                         Dim Treffer As System.Text.RegularExpressions.Match = Treffer_Regex(n)
-                        [String] = [String].Substring(0, Treffer.Index) & TextBox2.Text & [String].Substring(Treffer.Index + Treffer.Length)
+                        Zeile = Zeile.Substring(0, Treffer.Index) & TextBox2.Text & Zeile.Substring(Treffer.Index + Treffer.Length)
                     Next
                     Geaendert = True
                 End If
                 If CheckBox1.Checked Then
                     ' The file is rebuilt with LF after every line, so CRLF endings become LF when
                     ' it is written back.
-                    File_neu &= [String] & vbLf
+                    File_neu &= Zeile & vbLf
                 End If
                 If Treffer_Regex.Count > 0 Then
                     ' With replacing on, the line recorded is the already replaced text.
-                    Suchen.push(New gteFoundItem(file, i, [String]))
+                    Suchen.push(New gteFoundItem(file, i, Zeile))
                 End If
             Catch ex As Exception
                 MsgBox(ex.Message)

@@ -14,12 +14,12 @@ Public Class SuchenInDateienErgebnisse
 
     Public Sub LoadTable()
 
-        ' getFirstElement comes before any getNextElement; rows are added while Suchen.empty stays
-        ' True.
-        If Suchen.empty Then
+        ' getFirstElement comes before any getNextElement; rows are added while
+        ' Suchen.hasNextElement stays True.
+        If Suchen.hasNextElement Then
             pushTuple(Suchen.getFirstElement())
         End If
-        While Suchen.empty
+        While Suchen.hasNextElement
             pushTuple(Suchen.getNextElement())
         End While
 

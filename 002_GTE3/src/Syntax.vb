@@ -3,7 +3,7 @@ Imports CodeMax3
 Module Syntax
     Public KeyList As New gteKeyWordList
 
-    Private Lang_Deadalus As Language
+    Private Lang_Daedalus As Language
     ''' <summary>
     ''' Reading returns Nothing until the setter has run at least once. Each assignment builds the
     ''' token sets and registers the language with the editor.
@@ -11,26 +11,26 @@ Module Syntax
     Public Property Daedalus() As Language
         Get
 
-            If Lang_Deadalus Is Nothing Then
+            If Lang_Daedalus Is Nothing Then
                 Return Nothing
             Else
-                Return Lang_Deadalus
+                Return Lang_Daedalus
             End If
         End Get
         Set(ByVal value As Language)
             ' The first assignment creates the language object. Later assignments reuse it,
             ' unregister it first and empty its token sets, so the Register call at the end of
             ' this setter runs on a language that is not already registered, with each set once.
-            If Lang_Deadalus Is Nothing Then
-                Lang_Deadalus = New LanguageClass
+            If Lang_Daedalus Is Nothing Then
+                Lang_Daedalus = New LanguageClass
             Else
-                Lang_Deadalus.Unregister()
-                Lang_Deadalus.TokenSets.Clear()
+                Lang_Daedalus.Unregister()
+                Lang_Daedalus.TokenSets.Clear()
             End If
             ' ts is reused for the line-comment and string sets. A fresh TokenSetClass is assigned
             ' before each use, so each Add receives its own object.
             Dim ts As TokenSet = Nothing
-            Lang_Deadalus.Name = "Daedalus"
+            Lang_Daedalus.Name = "Daedalus"
 
             ' Klammern
             Dim Klammern As TokenSet = New TokenSetClass
@@ -56,7 +56,7 @@ Module Syntax
                 .Tokens.Add("(")
                 .Tokens2.Add(")")
             End With
-            Lang_Deadalus.TokenSets.Add(Klammern)
+            Lang_Daedalus.TokenSets.Add(Klammern)
 
             ts = New TokenSetClass
             With ts
@@ -70,7 +70,7 @@ Module Syntax
                 .FontStyle = cmFontStyle.cmFontStyleItalic
                 .Tokens.Add("//")
             End With
-            Lang_Deadalus.TokenSets.Add(ts)
+            Lang_Daedalus.TokenSets.Add(ts)
 
 
             ' keywords
@@ -88,7 +88,7 @@ Module Syntax
                 .Tokens.Add("/*")
                 .Tokens2.Add("*/")
             End With
-            Lang_Deadalus.TokenSets.Add(blockkom)
+            Lang_Daedalus.TokenSets.Add(blockkom)
 
             ' Strings
             ts = New TokenSetClass
@@ -104,7 +104,7 @@ Module Syntax
                 .Tokens.Add(Chr(34))
                 .Tokens2.Add(Chr(34))
             End With
-            Lang_Deadalus.TokenSets.Add(ts)
+            Lang_Daedalus.TokenSets.Add(ts)
 
 
             ' The keyword sets set no Type, only tokens. They are valid only in the bracket scope
@@ -139,7 +139,7 @@ Module Syntax
                 .Tokens.Add("C_Info")
                 .Tokens.Add("C_Item")
             End With
-            Lang_Deadalus.TokenSets.Add(mainkeys)
+            Lang_Daedalus.TokenSets.Add(mainkeys)
 
             Dim usertypes As TokenSet = New TokenSetClass
 
@@ -487,7 +487,7 @@ Module Syntax
                 .Tokens.Add("Wld_SpawnNpcRange")
                 .Tokens.Add("Wld_StopEffect")
             End With
-            Lang_Deadalus.TokenSets.Add(usertypes)
+            Lang_Daedalus.TokenSets.Add(usertypes)
             usertypes = Nothing
             Dim standarts As TokenSet = New TokenSetClass
             With standarts
@@ -506,7 +506,7 @@ Module Syntax
                 .Tokens.Add("itm")
                 .Tokens.Add("her")
             End With
-            Lang_Deadalus.TokenSets.Add(standarts)
+            Lang_Daedalus.TokenSets.Add(standarts)
             standarts = Nothing
             Dim Constants As TokenSet = New TokenSetClass
             With Constants
@@ -524,7 +524,7 @@ Module Syntax
                 .Tokens.Add("DEFAULT")
                 .Tokens.Add("LOOP_continue")
             End With
-            Lang_Deadalus.TokenSets.Add(Constants)
+            Lang_Daedalus.TokenSets.Add(Constants)
             Constants = Nothing
 
             ' This set has no tokens and only declares the bracket and top-level scopes. It is
@@ -535,11 +535,11 @@ Module Syntax
                 .ValidScopes.Add(Klammern)
                 .ValidScopes.Add(Nothing)
             End With
-            Lang_Deadalus.TokenSets.Add(otherkeys)
+            Lang_Daedalus.TokenSets.Add(otherkeys)
 
             ' Registration comes only after every token set has been added. The IniFile and
             ' MdsFile getters follow the same order.
-            Lang_Deadalus.Register()
+            Lang_Daedalus.Register()
 
         End Set
     End Property

@@ -171,16 +171,15 @@ Public Class Syntaxfilter
     Private Sub FilterD(ByVal file As String)
         ' Scripts are Windows-1252 text, as the editor reads and saves them.
         Dim sr As New StreamReader(file, System.Text.Encoding.GetEncoding(1252))
-        Dim datetext As String = sr.ReadToEnd()
+        Dim dateitext As String = sr.ReadToEnd()
         sr.Close()
-        FilterText(datetext)
+        FilterText(dateitext)
     End Sub
 
     Sub FilterText(ByVal dateitext As String)
         Dim m As Match
         Dim mc As MatchCollection
         Dim ret As New ArrayList
-        Dim count As Byte = 0
 
         mc = Regex.Matches(dateitext, "\/\/[^\n]*(instance|class|var|const|func|prototype|ai_output|\*)[^\n]*(\n|$)", RegexOptions.IgnoreCase)
         For Each m In mc

@@ -24,7 +24,7 @@ Public Class TextureViewer
     Private Const VFlag As Byte = 16 '0x10
     Private Const HFlag As Byte = 32 '0x20
 
-    Private Sub DurchsuchenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Durchsuchen.Click
+    Private Sub Durchsuchen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Durchsuchen.Click
         With New FolderBrowserDialog
             If IO.Directory.Exists(Path.Text) Then .SelectedPath = Path.Text
             If .ShowDialog() = DialogResult.OK Then
@@ -45,13 +45,13 @@ Public Class TextureViewer
     End Sub
 
     Sub pushPathNodes(ByVal parent As TreeNode, ByVal path As String)
-        Dim tmpNode As TreeNode, Path2 As String
+        Dim tmpNode As TreeNode, Ordnername As String
         Dim str As String
 
         Try
             For Each str In Directory.GetDirectories(path)
-                Path2 = str.Substring(str.LastIndexOfAny("\/".ToCharArray) + 1)
-                tmpNode = parent.Nodes.Add(str, Path2, 0, 0)
+                Ordnername = str.Substring(str.LastIndexOfAny("\/".ToCharArray) + 1)
+                tmpNode = parent.Nodes.Add(str, Ordnername, 0, 0)
                 tmpNode.ToolTipText = str
                 pushPathNodes(tmpNode, str)
             Next
@@ -102,7 +102,7 @@ Public Class TextureViewer
         Dim PixelBuffer As Byte() 'TGA-Bild
         Dim RleBuffer As Byte() 'Buffer zum Auspacken wenn das TGA Bild mit RLE kodiert ist
         Dim ColorMap As Byte() 'Farbpalette wenn das Bild nur 8 Bit Farbtiefe hat
-        Dim IsFlipped As Boolean 'Synchron ?
+        Dim IsPadded As Boolean 'Synchron ?
 
         Dim Palette As ColorPalette
         Dim PixelFormat As PixelFormat
@@ -131,7 +131,7 @@ Public Class TextureViewer
             ImageWidth = Header.Width
             ImageHeight = Header.Height
             If ImageWidth Mod 4 = 0 Or _
-                Header.Bits = 32 Then IsFlipped = True
+                Header.Bits = 32 Then IsPadded = True
 
             Select Case Header.ImageType
                 'Unterstützte Formate
@@ -156,7 +156,7 @@ Public Class TextureViewer
                         Case Else
                             PixelFormat = System.Drawing.Imaging.PixelFormat.Undefined
                     End Select
-                    If Not IsFlipped Then ReDim PixelBuffer(ImageHeight * RowSize - 1)
+                    If Not IsPadded Then ReDim PixelBuffer(ImageHeight * RowSize - 1)
                     ReDim RleBuffer(ImageHeight * (ImageWidth * PixelSize) - 1)
             End Select
 
@@ -228,7 +228,7 @@ Public Class TextureViewer
             br.Close()
             File.Close()
         Finally
-            If File IsNot Nothing Then DirectCast(File, System.IDisposable).Dispose()
+            If File IsNot Nothing Then File.Dispose()
         End Try
 
         If PixelFormat = System.Drawing.Imaging.PixelFormat.Undefined Then Return Nothing
@@ -237,7 +237,7 @@ Public Class TextureViewer
         'Die Daten Zeile für Zeile umkopieren falls kein 4er Vielfaches
         Select Case Header.ImageType
             Case 1, 2, 3, 9, 10, 11
-                If Not IsFlipped Then
+                If Not IsPadded Then
                     For Y = 0 To ImageHeight - 1
                         For X = 0 To ImageWidth - 1
                             ' Round up to nearest DWORD.
@@ -255,7 +255,7 @@ Public Class TextureViewer
 
                 'Bilddaten in in Bitmap kopieren
                 Dim PinnedBits As GCHandle
-                If IsFlipped Then
+                If IsPadded Then
                     PinnedBits = GCHandle.Alloc(RleBuffer, GCHandleType.Pinned)
                 Else
                     PinnedBits = GCHandle.Alloc(PixelBuffer, GCHandleType.Pinned)

@@ -1,5 +1,5 @@
 ''' <summary>
-''' E1: the editor started with a file or -devmode on the command line. As an own process it starts
+''' The editor started with a file or -devmode on the command line. As an own process it starts
 ''' GTE3.exe as the tests do (Gui), with this process's command line, which the editor reads, and
 ''' prints the open tab and whether the Debug window shows.
 ''' </summary>

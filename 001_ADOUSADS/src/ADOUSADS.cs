@@ -43,7 +43,7 @@ namespace ADOUSADS
             }
 
             //Listen erzeugen
-            ArrayList AIO_String = new ArrayList();
+            ArrayList AIO_Liste = new ArrayList();
 
             //ORDNER EINLESEN
             DirectoryInfo di1 = new DirectoryInfo(Path.GetDirectoryName(PfadOU + "\\Content\\Story\\"));
@@ -61,7 +61,7 @@ namespace ADOUSADS
                 OUInfo ouinfo;
                 //RegEx aufbauen
                 Regex AOS = new Regex("AI_Output");
-                Regex C = new Regex("=");
+                Regex Zuweisung = new Regex("=");
                 MatchCollection mc;
                 int pos = 0;
                 foreach (FileInfo f in file)
@@ -74,7 +74,7 @@ namespace ADOUSADS
                         // In svm.d each spoken line is an assignment, so every "=" in the file
                         // starts a record, including any "=" that is not a voice line; such
                         // matches still add an entry with empty name and text.
-                        mc = C.Matches(inhalt);
+                        mc = Zuweisung.Matches(inhalt);
                         foreach (Match m in mc)
                         {
                             ouinfo.Name = "";
@@ -85,7 +85,7 @@ namespace ADOUSADS
                             // The scan stops only at a newline; a match on the last line of a file
                             // without a trailing newline runs past the end and throws
                             // IndexOutOfRangeException.
-                            while (inhalt[pos] != Convert.ToChar("\n") )
+                            while (inhalt[pos] != '\n' )
                             {
                                 // Only the first quoted string on the line becomes the name; the
                                 // subtitle is taken from a "//" comment that follows it, and a
@@ -106,7 +106,7 @@ namespace ADOUSADS
                                     pos += 2;
                                     // The subtitle runs up to the newline, so on files with CRLF
                                     // endings the stored text keeps the trailing carriage return.
-                                    while (inhalt[pos] != Convert.ToChar("\n"))
+                                    while (inhalt[pos] != '\n')
                                     {
                                         sString.Append(inhalt[pos]);
                                         pos++;
@@ -118,7 +118,7 @@ namespace ADOUSADS
                             }
                             // Entries are added even when no name was found, so the count written
                             // to the header includes them.
-                            AIO_String.Add(ouinfo);
+                            AIO_Liste.Add(ouinfo);
                         }
                     }
                     else
@@ -135,7 +135,7 @@ namespace ADOUSADS
                             // inside the argument list; a call written with different spacing can
                             // land past the opening quote of the name.
                             pos = m.Index + m.Length + 5;
-                            while (inhalt[pos] != Convert.ToChar("\n"))
+                            while (inhalt[pos] != '\n')
                             {
                                 if (ouinfo.Name == "" && inhalt[pos] == '"')
                                 {
@@ -155,7 +155,7 @@ namespace ADOUSADS
                                 else if (ouinfo.Name != "" && inhalt[pos] == '/' && inhalt[pos+1] == '/')
                                 {
                                     pos += 2;
-                                    while (inhalt[pos] != Convert.ToChar("\n"))
+                                    while (inhalt[pos] != '\n')
                                     {
                                         sString.Append(inhalt[pos]);
                                         pos++;
@@ -165,7 +165,7 @@ namespace ADOUSADS
                                 }
                                 pos++;
                             }
-                            AIO_String.Add(ouinfo);
+                            AIO_Liste.Add(ouinfo);
                         }
                     }
                 }
@@ -177,10 +177,10 @@ namespace ADOUSADS
             // instead of loading stale subtitles.
             if (File.Exists(PfadOU + "\\Content\\Cutscene\\OU.BIN") == true) { File.Delete(PfadOU + "\\Content\\Cutscene\\OU.BIN"); }
             //Vorhandenes File oeffnen
-            using (StreamWriter sw_ou_ini = new StreamWriter(PfadOU + "\\Content\\Cutscene\\OU.CSL", false, System.Text.Encoding.GetEncoding(1252)))
+            using (StreamWriter sw_ou_csl = new StreamWriter(PfadOU + "\\Content\\Cutscene\\OU.CSL", false, System.Text.Encoding.GetEncoding(1252)))
             {
                 //Header schreiben
-                sw_ou_ini.Write(
+                sw_ou_csl.Write(
                     "ZenGin Archive" + "\r\n" +
                     "ver 1" + "\r\n" +
                     "zCArchiverGeneric" + "\r\n" +
@@ -190,19 +190,19 @@ namespace ADOUSADS
                     "user Modder" + "\r\n" +
                     "END" + "\r\n" +
                     "objects " +
-                    Convert.ToString((AIO_String.Count * 3) + 1) + "\r\n" +
+                    Convert.ToString((AIO_Liste.Count * 3) + 1) + "\r\n" +
                     "END" + "\r\n" +
                     "\r\n" +
                     "[% zCCSLib 0 0]" + "\r\n" +
                     "\tNumOfItems=int:" +
-                    AIO_String.Count + "\r\n");
-                for (int i = 0; i < AIO_String.Count; i++)
+                    AIO_Liste.Count + "\r\n");
+                for (int i = 0; i < AIO_Liste.Count; i++)
                 {
                     inhalt = "\t[% zCCSBlock 0 " +
                         Convert.ToString(i * 3 + 1) + "]" +
                         "\r\n" +
                         "\t\tblockName=string:" +
-                        ((OUInfo)AIO_String[i]).Name +
+                        ((OUInfo)AIO_Liste[i]).Name +
                         "\r\n" +
                         "\t\tnumOfBlocks=int:1" +
                         "\r\n" +
@@ -218,20 +218,20 @@ namespace ADOUSADS
                         "\t\t\t\tsubType=enum:0" +
                         "\r\n" +
                         "\t\t\t\ttext=string:" +
-                        ((OUInfo)AIO_String[i]).Text +
+                        ((OUInfo)AIO_Liste[i]).Text +
                         "\r\n" +
                         "\t\t\t\tname=string:" +
-                        ((OUInfo)AIO_String[i]).Name.ToUpper() +
+                        ((OUInfo)AIO_Liste[i]).Name.ToUpper() +
                         ".WAV\r\n" +
                         "\t\t\t[]" + "\r\n" +
                         "\t\t[]" + "\r\n" +
                         "\t[]" + "\r\n";
-                    sw_ou_ini.Write(inhalt);
+                    sw_ou_csl.Write(inhalt);
                 }
-                sw_ou_ini.WriteLine("[]");
-                sw_ou_ini.Close();
-                sw_ou_ini.Dispose();
-                Console.WriteLine(AIO_String.Count.ToString() + " Untertitel erstellt!");
+                sw_ou_csl.WriteLine("[]");
+                sw_ou_csl.Close();
+                sw_ou_csl.Dispose();
+                Console.WriteLine(AIO_Liste.Count.ToString() + " Untertitel erstellt!");
                 Console.ReadKey();
             }
         }//Main
